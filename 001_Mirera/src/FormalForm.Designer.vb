@@ -1,0 +1,4 @@
+Partial Public Class FormalForm
+    Inherits ProposalBaseForm
+
+End Class

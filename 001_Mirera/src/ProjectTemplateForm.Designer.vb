@@ -1,0 +1,18 @@
+Partial Class ProjectTemplateForm
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Name = "ProjectTemplateForm"
+        Me.Size = New System.Drawing.Size(912, 680)
+    End Sub
+
+End Class

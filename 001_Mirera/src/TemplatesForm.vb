@@ -1,0 +1,17 @@
+''' <summary>
+''' A placeholder page with no controls beyond the designer's sizing.
+''' </summary>
+Public Class TemplatesForm
+    Inherits PageControl
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call.
+
+    End Sub
+
+End Class

@@ -1,0 +1,15 @@
+#Region " Imports "
+
+
+#End Region
+
+Partial Public Class PreferencesForm
+    Inherits PageControl
+
+
+#Region " Form Designer Fields "
+
+#End Region
+
+
+End Class
