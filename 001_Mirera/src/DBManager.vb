@@ -274,11 +274,12 @@ Public Class DBManager
 	End Function
 	
 	''' <summary>
-	''' FillSchema runs before Fill, so the table carries column types, keys and AutoIncrement flags
-	''' even when no rows come back. With catchErors the error is logged and the possibly empty
-	''' table is returned; otherwise the error is rethrown.
+	''' With fillSchema, FillSchema runs before Fill, so the table carries column types, keys and
+	''' AutoIncrement flags even when no rows come back; without it the statement runs once, by Fill.
+	''' With catchErors the error is logged and the possibly empty table is returned; otherwise the
+	''' error is rethrown.
 	''' </summary>
-	Public Function GetDataTable(ByVal query As String, Optional ByVal catchErors As Boolean = True) As DataTable
+	Public Function GetDataTable(ByVal query As String, Optional ByVal catchErors As Boolean = True, Optional ByVal fillSchema As Boolean = True) As DataTable
 		If Not CheckConnection() Then
 			Return Nothing
 		End If
@@ -286,7 +287,7 @@ Public Class DBManager
 		
 		Try
 			Dim OleAdapter As New OleDbDataAdapter(query, Conn)
-			OleAdapter.FillSchema(oOleTable, SchemaType.Mapped)
+			If fillSchema Then OleAdapter.FillSchema(oOleTable, SchemaType.Mapped)
 			OleAdapter.Fill(oOleTable)
 		Catch ex As Exception
 			If catchErors Then

@@ -94,6 +94,17 @@ Public Class EditableListView
     ''' Does nothing without a selected row and a non-empty EditableColumns; otherwise opens the box
     ''' over the first selected row in the leftmost editable column.
     ''' </summary>
+    ''' <summary>
+    ''' Selects the given row and opens the box over it; with Nothing it edits the first selected row.
+    ''' </summary>
+    Public Sub BeginEdit(ByVal item As ListViewItem)
+        If Not item Is Nothing Then
+            Me.SelectedItems.Clear()
+            item.Selected = True
+        End If
+        BeginEdit()
+    End Sub
+
     Public Sub BeginEdit()
         If Me.SelectedIndices.Count = 0 Or (EditableColumns Is Nothing) Then Return
         If EditableColumns.Length = 0 Then Return

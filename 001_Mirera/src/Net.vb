@@ -46,4 +46,28 @@ Friend Class Net
         End Try
     End Function
 
+    ''' <summary>
+    ''' Requests the URI and returns the reply's lines, or Nothing when no reply comes. Credentials
+    ''' apply only when both name and password are given, as in DowloadFile.
+    ''' </summary>
+    Public Shared Function GetURL(ByVal URI As String, ByVal userName As String, ByVal password As String) As String()
+        Try
+            Dim req As HttpWebRequest = HttpWebRequest.Create(URI)
+            If Not userName Is Nothing AndAlso Not password Is Nothing Then
+                req.Credentials = New NetworkCredential(userName, password)
+            End If
+            Dim lines As New Collections.Generic.List(Of String)
+            Using resp As WebResponse = req.GetResponse(), reader As New StreamReader(resp.GetResponseStream())
+                Dim line As String = reader.ReadLine()
+                While Not line Is Nothing
+                    lines.Add(line)
+                    line = reader.ReadLine()
+                End While
+            End Using
+            Return lines.ToArray()
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
 End Class

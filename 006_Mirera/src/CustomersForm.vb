@@ -292,7 +292,7 @@ Partial Public Class CustomersForm
 
         CurrentState.CustomerId = CurrentState.CustomerId
 
-        a.This.SetTitle()
+        MainForm.This.SetTitle()
 
     End Sub
 
@@ -353,7 +353,7 @@ Partial Public Class CustomersForm
                 CurrentState.UnloadProject()
             End If
 
-            a.This.SetTitle()
+            MainForm.This.SetTitle()
         End If
     End Sub
 
@@ -379,7 +379,7 @@ Partial Public Class CustomersForm
             ' the new project.
             CurrentState.ProjectId = CLng(cbProjects.SelectedId)
             CurrentState.CustomerId = CLng(cbCustomers.SelectedId)
-            a.This.SetTitle()
+            MainForm.This.SetTitle()
             Navigator.SyncAll(Navigator.SyncMessage.ProjectLoaded)
             Navigator.ShowPage(GetType(ProjectStandardForm), True)
 
@@ -410,7 +410,7 @@ Partial Public Class CustomersForm
 
             CurrentState.ProjectId = CLng(id)
             CurrentState.CustomerId = CLng(cbCustomers.SelectedId)
-            a.This.SetTitle()
+            MainForm.This.SetTitle()
             Navigator.SyncAll(Navigator.SyncMessage.ProjectLoaded)
             Navigator.ShowPage(GetType(ProjectStandardForm), True)
 
@@ -437,7 +437,7 @@ Partial Public Class CustomersForm
                     CurrentState.UnloadProject()
                 End If
 
-                a.This.SetTitle()
+                MainForm.This.SetTitle()
             End If
         Else
             MsgBox.Inform("No project selected.", Nothing)

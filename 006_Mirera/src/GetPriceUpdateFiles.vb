@@ -33,7 +33,7 @@ Public Class GetPriceUpdateFiles
                 Password = Configuration.ConfigurationSettings.AppSettings("PriceUpdatePassword").ToString
             End If
 
-            Dim FileListBuff As String() = Net.GetURL(URLcheck & "?name=&company=&address1=&address2=&city=&state=&country=&zip=&phone=&email=&code=" & RegKey & "&activationKey=" & ActivationKey, UserName, Password)
+            Dim FileListBuff As String() = Net.GetURL(URLcheck & "?name=&company=&address1=&address2=&city=&state=&country=&zip=&phone=&email=&code=" & Registration.RegKey & "&activationKey=" & Registration.ActivationKey, UserName, Password)
             If FileListBuff Is Nothing Then
                 State = 3
                 Exit Sub

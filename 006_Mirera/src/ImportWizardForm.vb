@@ -271,7 +271,7 @@ Public Class ImportWizardForm
     Public Sub ImportParts()
 
         ' The CopyDatabase call comes first, before any part or category is written.
-        CopyDatabase(Config("DBBackupFolder"), "ClearEst_UpdateAutoBackup.mdb")
+        MainForm.CopyDatabase(Config("DBBackupFolder"), "ClearEst_UpdateAutoBackup.mdb")
 
         Cursor = Cursors.WaitCursor
 

@@ -112,7 +112,7 @@ Private Sub Process()
 
 	If FilesName.Length > 0 Then
 		'back up database
-		DB.CopyDatabase(Globals.Config("DBBackupFolder"), "ClearEst_UpdateAutoBackup.mdb")
+		MainForm.CopyDatabase(Globals.Config("DBBackupFolder"), "ClearEst_UpdateAutoBackup.mdb")
 		CommonUpdated = 0
 		CommonInserted = 0
 		Dim i As Integer
@@ -607,7 +607,7 @@ End Sub
 				Case 2 'NOT Subscribed
 					MsgBox.Alert("Your subscription to Clear Estimates has been cancelled. " & ControlChars.NewLine & "You will need to purchase a license to Clear Estimates or re-subscribe to continue using the program.", "Price Update")
 					Registration.RegKey = ""
-					Locator.This.Close()
+					MainForm.This.Close()
 					Me.Close()
 					Me.Dispose()
 

@@ -4,7 +4,7 @@ Imports Mirera.Business
 Imports Mirera.Graphics
 Imports Mirera.Utils
 Partial Public Class PartEditForm
-    Inherits Mirera.Controls.Interop.PageControl
+    Inherits Mirera.PageControl
 
 #Region " Windows Form Designer generated code "
 

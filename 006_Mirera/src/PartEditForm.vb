@@ -87,20 +87,20 @@ Partial Public Class PartEditForm
     Private Sub InitInterface()
         ' Each unit-type button gets its skin image and its caption from
         ' PartTypesObj.PluralText, using that button's own index.
-        rbUnits.Image = Mirera.GUI.Skin.GetImage("Parts", "Part Type Images", "Units", "")
+        rbUnits.Image = Skin.GetImage("Parts", "Part Type Images", "Units", "")
         rbUnits.Text = PartTypesObj.PluralText(1)
-        rbLin.Image = Mirera.GUI.Skin.GetImage("Parts", "Part Type Images", "Lin Feet", "")
+        rbLin.Image = Skin.GetImage("Parts", "Part Type Images", "Lin Feet", "")
         rbLin.Text = PartTypesObj.PluralText(3)
-        rbSq.Image = Mirera.GUI.Skin.GetImage("Parts", "Part Type Images", "Sq Feet", "")
+        rbSq.Image = Skin.GetImage("Parts", "Part Type Images", "Sq Feet", "")
         rbSq.Text = PartTypesObj.PluralText(2)
-        rbCu.Image = Mirera.GUI.Skin.GetImage("Parts", "Part Type Images", "Cu Yds", "")
+        rbCu.Image = Skin.GetImage("Parts", "Part Type Images", "Cu Yds", "")
         rbCu.Text = PartTypesObj.PluralText(4)
-        rbDollars.Image = Mirera.GUI.Skin.GetImage("Parts", "Part Type Images", "Dollars", "")
+        rbDollars.Image = Skin.GetImage("Parts", "Part Type Images", "Dollars", "")
         rbDollars.Text = PartTypesObj.PluralText(5)
-        rbHours.Image = Mirera.GUI.Skin.GetImage("Parts", "Part Type Images", "Hours", "")
+        rbHours.Image = Skin.GetImage("Parts", "Part Type Images", "Hours", "")
         rbHours.Text = PartTypesObj.PluralText(6)
 
-        slHeader.Font = GUI.Skin.GetFont("General", "BoldFont", "", "")
+        slHeader.Font = Skin.GetFont("General", "BoldFont", "", "")
 
         ' The cost-source buttons and the unit-type buttons all share one handler.
         ' CheckedChanged fires whenever Checked changes, so the handler runs when a button is
@@ -138,10 +138,10 @@ Partial Public Class PartEditForm
             lbParts.Top += rbSameRank.Height
         End If
 
-        slTimeNote1.Font = GUI.Skin.GetFont("General", "SmallerFont", "", "")
-        slHourlyMultPer.Font = GUI.Skin.GetFont("General", "SmallerFont", "", "")
-        slMaterialMultNote.Font = GUI.Skin.GetFont("General", "SmallerFont", "", "")
-        Label10.Font = GUI.Skin.GetFont("General", "SmallerFont", "", "")
+        slTimeNote1.Font = Skin.GetFont("General", "SmallerFont", "", "")
+        slHourlyMultPer.Font = Skin.GetFont("General", "SmallerFont", "", "")
+        slMaterialMultNote.Font = Skin.GetFont("General", "SmallerFont", "", "")
+        Label10.Font = Skin.GetFont("General", "SmallerFont", "", "")
 
     End Sub
 
@@ -223,13 +223,13 @@ Partial Public Class PartEditForm
             Case Mirera.Constants.PartType.Unit
                 rbUnits.Checked = True
 
-            Case Mirera.Constants.PartType.SquareFoot
+            Case Mirera.Constants.PartType.SqFoot
                 rbSq.Checked = True
 
             Case Mirera.Constants.PartType.LinFoot
                 rbLin.Checked = True
 
-            Case Mirera.Constants.PartType.CubicYard
+            Case Mirera.Constants.PartType.CuYard
                 rbCu.Checked = True
 
             Case Mirera.Constants.PartType.Dollar

@@ -457,7 +457,7 @@ Public Class PartsForm
     ''' </summary>
     Private Sub SetField(ByVal name As String, ByVal value As Object)
         CategoriesTable.Rows(0)(name) = value
-        Me.BindingContext(Me.CategoriesTable).Refresh()
+        CType(Me.BindingContext(Me.CategoriesTable), CurrencyManager).Refresh()
     End Sub
 
     ''' <summary>
@@ -556,7 +556,7 @@ Public Class PartsForm
                         DBAction.DeletePart(rowId)
                     End If
                 Next
-                Me.Navigator.SyncAll(Navigator.SyncMessage.PartChanged)
+                Navigator.SyncAll(Navigator.SyncMessage.PartChanged)
             End If
         Else
             MsgBox.Inform("No part selected!", Nothing)
@@ -643,7 +643,7 @@ Public Class PartsForm
     Private Sub bnSaveParts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bnSaveParts.Click
         PartsSingleTable.SaveToDatabase(Nothing)
         IsInternalSync = True
-        Me.Navigator.SyncAll(Navigator.SyncMessage.PartChanged)
+        Navigator.SyncAll(Navigator.SyncMessage.PartChanged)
         IsInternalSync = False
         Me.bnSaveParts.Enabled = False
     End Sub
@@ -706,7 +706,7 @@ Public Class PartsForm
             If MsgBox.Ask("Are you sure you want to change the material multiplier for all displayed parts?", Nothing) Then
                 curSelCategory = Me.cbCategories.SelectedId
                 Globals.DBHandle.Execute(sqlUpdate)
-                Me.Navigator.SyncAll(Navigator.SyncMessage.CategoryChanged)
+                Navigator.SyncAll(Navigator.SyncMessage.CategoryChanged)
                 ' The selection is restored because the CategoryChanged sync refills the combo.
                 If curSelCategory > "" Then Me.cbCategories.SelectedId = curSelCategory
             End If

@@ -109,7 +109,7 @@ Public Class PrintingForm
 
         ' On Win95, Win98 and WinME, SetStyle is skipped. There the configured base font and color
         ' from GetReportStyle are not applied.
-        Select Case GetOSVersion()
+        Select Case Registration.GetOSVersion()
             Case "Win95", "Win98", "WinME"
             Case Else
                 Styler.SetStyle(GetReportStyle(), Nothing, Nothing)

@@ -191,11 +191,11 @@ Partial Public Class ProjectStandardForm
             nr.Material = Formats.MoneyToString(r.Item("material_cost"), "$0.00")
             ' A part type with no image gets a null image; otherwise the image is stored as BMP
             ' bytes.
-            If PartTypesObj.Item(r.Item("type_id")) Is Nothing Then
+            If PartTypesObj(r.Item("type_id")) Is Nothing Then
                 nr.PartTypeImage = Nothing
             Else
                 Dim arr As New IO.MemoryStream
-                PartTypesObj.Item(r.Item("type_id")).Save(arr, Imaging.ImageFormat.Bmp)
+                PartTypesObj(r.Item("type_id")).Save(arr, Imaging.ImageFormat.Bmp)
                 nr.PartTypeImage = arr.ToArray()
             End If
             ' Qty goes through a string to CInt, which rounds halves to even: "2.5" becomes 2.

@@ -120,7 +120,7 @@ Partial Public Class ProjectStandardForm
         ProjectInfoTable.SaveToDatabase(0)
         bnSave.Enabled = False
         CurrentState.ProjectId = CurrentState.ProjectId
-        mdiMainForm.This.SetTitle()
+        MainForm.This.SetTitle()
         MarkupChanged = False
         SendSync(Navigator.SyncMessage.ProjectInfoChanged)
         ' From here on this saved type is the baseline for the next conversion check.

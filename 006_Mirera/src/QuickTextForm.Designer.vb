@@ -16,39 +16,39 @@ Partial Class QuickTextForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents btClose As DotNetWidgets.BButton
+    Friend WithEvents btClose As Mirera.BButton
     Friend WithEvents DataGridTextBoxColumn1 As System.Windows.Forms.DataGridTextBoxColumn
     Friend WithEvents DataGridTextBoxColumn2 As System.Windows.Forms.DataGridTextBoxColumn
-    Friend WithEvents bnNew As DotNetWidgets.BButtonNew
-    Friend WithEvents bnDelete As DotNetWidgets.BButtonDel
-    Friend WithEvents bnSave As DotNetWidgets.BButtonSave
-    Friend WithEvents BLabel1 As DotNetWidgets.BLabel
-    Friend WithEvents BLabel2 As DotNetWidgets.BLabel
-    Friend WithEvents tbDescription As DotNetWidgets.BTextBox
-    Friend WithEvents cbItems As DotNetWidgets.BComboBox
+    Friend WithEvents bnNew As Mirera.BButtonNew
+    Friend WithEvents bnDelete As Mirera.BButtonDel
+    Friend WithEvents bnSave As Mirera.BButtonSave
+    Friend WithEvents BLabel1 As Mirera.BLabel
+    Friend WithEvents BLabel2 As Mirera.BLabel
+    Friend WithEvents tbDescription As Mirera.BTextBox
+    Friend WithEvents cbItems As Mirera.BComboBox
     Friend WithEvents cbCategories As Mirera.GuiComponents.PartCategoriesComboBox
-    Friend WithEvents lb1 As DotNetWidgets.BLabel
-    Friend WithEvents bnCatEditor As DotNetWidgets.BButton
-    Friend WithEvents bnUse As DotNetWidgets.BButton
+    Friend WithEvents lb1 As Mirera.BLabel
+    Friend WithEvents bnCatEditor As Mirera.BButton
+    Friend WithEvents bnUse As Mirera.BButton
     '
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.btClose = New DotNetWidgets.BButton()
+        Me.btClose = New Mirera.BButton()
         Me.DataGridTextBoxColumn1 = New System.Windows.Forms.DataGridTextBoxColumn()
         Me.DataGridTextBoxColumn2 = New System.Windows.Forms.DataGridTextBoxColumn()
-        Me.bnNew = New DotNetWidgets.BButtonNew()
-        Me.tbDescription = New DotNetWidgets.BTextBox()
-        Me.bnDelete = New DotNetWidgets.BButtonDel()
-        Me.bnSave = New DotNetWidgets.BButtonSave()
-        Me.cbItems = New DotNetWidgets.BComboBox()
-        Me.BLabel1 = New DotNetWidgets.BLabel()
-        Me.BLabel2 = New DotNetWidgets.BLabel()
+        Me.bnNew = New Mirera.BButtonNew()
+        Me.tbDescription = New Mirera.BTextBox()
+        Me.bnDelete = New Mirera.BButtonDel()
+        Me.bnSave = New Mirera.BButtonSave()
+        Me.cbItems = New Mirera.BComboBox()
+        Me.BLabel1 = New Mirera.BLabel()
+        Me.BLabel2 = New Mirera.BLabel()
         Me.cbCategories = New Mirera.GuiComponents.PartCategoriesComboBox()
-        Me.lb1 = New DotNetWidgets.BLabel()
-        Me.bnCatEditor = New DotNetWidgets.BButton()
-        Me.bnUse = New DotNetWidgets.BButton()
+        Me.lb1 = New Mirera.BLabel()
+        Me.bnCatEditor = New Mirera.BButton()
+        Me.bnUse = New Mirera.BButton()
         Me.SuspendLayout()
         '
         'btClose

@@ -122,7 +122,7 @@ Public Class QuickTextForm
         End If
     End Sub
 
-    Public Overrides Sub Sync(ByVal action As Mirera.Core.Navigator.SyncMessage)
+    Public Overrides Sub Sync(ByVal action As Navigator.SyncMessage)
         If action = Navigator.SyncMessage.CategoryChanged Then
             ' Reloads categories while keeping the current selection when another page edits
             ' categories.

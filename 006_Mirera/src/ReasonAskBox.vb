@@ -3,6 +3,13 @@ Public Class ReasonAskBox
     Inherits BForm
 
     ''' <summary>
+    ''' Values for the constructor's buttons argument: dlgOptYESNO shows two buttons, Yes and No.
+    ''' </summary>
+    Public Enum DialogOptions
+        dlgOptYESNO = 2
+    End Enum
+
+    ''' <summary>
     ''' Used by the designer and by the other constructor; on its own it leaves every button's Tag
     ''' empty, so Clicked stays 0 whichever button is pressed.
     ''' </summary>

@@ -139,7 +139,7 @@ Public Class AppMenu
       MenuProvider = New DotNetMenuProvider()
       ' OwnerDraw is set only on top-level items; their submenus get special drawing through
       ' SetDrawSpecialForMenu.
-      MenuProvider.OwnerForm = AppWindow.This
+      MenuProvider.OwnerForm = MainForm.This
       MenuProvider.Colours.SetHighlightColourBase(Skin.GetColor("ApplicationMenu", "HighlightColor", "", ""))
       MenuProvider.Colours.SetBackgroundColour(Skin.GetColor("ApplicationMenu", "BackgroundColor", "", ""))
 
@@ -197,7 +197,7 @@ Public Class AppMenu
   'FileExit_Clicked - Call exit from app
   Private Sub FileExit_Clicked(ByVal sender As Object, ByVal e As System.EventArgs)
     ' Exits by closing the main window, so that window's own closing logic still runs.
-    AppWindow.This.Close()
+    MainForm.This.Close()
   End Sub
 
   Private Sub BackupDb_Clicked(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -296,7 +296,7 @@ Public Class AppMenu
   Private Sub HelpTopics_Clicked(ByVal sender As Object, ByVal e As System.EventArgs)
     ' Checks for the help file first, so a missing file makes this item do nothing.
     If IO.File.Exists(ToAbsolutePath("%Application Folder%Clear Estimates v2.HLP")) Then
-      Help.ShowHelp(AppWindow.ContentArea, ToAbsolutePath("%Application Folder%Clear Estimates v2.HLP"))
+      Help.ShowHelp(MainForm.ContentArea, ToAbsolutePath("%Application Folder%Clear Estimates v2.HLP"))
     End If
   End Sub
 

@@ -18,6 +18,12 @@ Public Class PartTypes
   Public SingularText(6) As String
   Public PluralText(6) As String
   Public ImagesList As New ImageList
+  ''' <summary>
+  ''' Type ids of assembly and custom text parts, which show no per-unit cost or install hours.
+  ''' No row of part_types has them yet.
+  ''' </summary>
+  Public Const Assembly As Integer = 7
+  Public Const CustomText As Integer = 8
   Public Sub New()
     ImagesList.Images.Add(Skin.GetImage("Parts", "Category Icon", "", ""))
     ImagesList.Images.Add(Skin.GetImage("Parts", "Part Type Images", "Units", ""))
@@ -114,9 +120,9 @@ Public Class LaborRatesComboBox
 
     Me.DropDownStyle = ComboBoxStyle.DropDownList
 
-    ' Fills the list at once only when AppWindow.This exists. Otherwise the list stays empty until
+    ' Fills the list at once only when MainForm.This exists. Otherwise the list stays empty until
     ' Populate is called.
-    If Not AppWindow.This Is Nothing Then
+    If Not MainForm.This Is Nothing Then
       Populate()
     End If
   End Sub
