@@ -225,7 +225,7 @@ Public Class DBAction
             "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.is_subcontr_amount,p1.is_subcontr_amount) AS is_subcontr_amount, " & vbCrLf & _
             "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.unit_cost,p1.unit_cost) AS unit_cost, " & vbCrLf & _
             "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.labor_rate_letter,p1.labor_rate_letter) AS labor_rate_letter, " & vbCrLf & _
-            "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.labor_rate, labor_rates.rate) AS rate, " & vbCrLf & _
+            "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.labor_rate, p1.rate) AS rate, " & vbCrLf & _
             "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.hourly_multiplier,p1.hourly_multiplier) AS hourly_multiplier, " & vbCrLf & _
             "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.material_multiplier,p1.material_multiplier) AS material_multiplier, " & vbCrLf & _
             "	IIf([_project_id]>0 Or [_project_id]=-1,pp1.rough_hours,p1.rough_hours) AS rough_hours, " & vbCrLf & _
