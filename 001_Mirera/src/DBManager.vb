@@ -206,7 +206,10 @@ Public Class DBManager
 			End If
 			Conn = New OleDbConnection(conAccess)
 			Conn.Open()
-		Catch
+		Catch ex As Exception
+			' A database that can't be opened lets the user pick another one, or quit.
+			If MainForm.ShowIncorrectDatabase(ex) Then Return Connect()
+			Return False
 		End Try
 		
 		Connect = True
