@@ -55,7 +55,9 @@ Public Class LeftPanel
     Public Function Activate(ByVal fr As System.Type) As Boolean
         Dim ib As ImageButton
         If fr Is GetType(CustomersForm) Then : ib = ibCustomers
+        ElseIf fr Is GetType(ProjectStandardForm) Then : ib = ibSView
         ElseIf fr Is GetType(ProjectTemplateForm) Then : ib = ibTView
+        ElseIf fr Is GetType(BoilerplateForm) Then : ib = ibBoilerplate
         ElseIf fr Is GetType(PreliminaryForm) Then : ib = ibPreliminary
         ElseIf fr Is GetType(FormalForm) Then : ib = ibFormal
         ElseIf fr Is GetType(SubcontractorForm) Then : ib = ibSubcontractor
@@ -406,7 +408,8 @@ Public Class LeftPanel
         Navigator.ShowPage(GetType(ProjectTemplateForm), True)
     End Sub
     Private Sub Reports_Click(ByVal sender As Object, ByVal e As EventArgs)
-
+        Me.Activate(GetType(BoilerplateForm))
+        Navigator.ShowPage(GetType(BoilerplateForm), False)
     End Sub
     Private Sub Preliminary_Click(ByVal sender As Object, ByVal e As EventArgs)
         Me.Activate(GetType(PreliminaryForm))

@@ -28,7 +28,7 @@ Namespace Global.DotNetWidgets
             Public Sub SetBackgroundColour(ByVal c As Color)
                 If c.IsEmpty Then Return
                 Background = c
-                IconColumn = ControlPaint.Dark(c, 0.05F)
+                IconColumn = Color.FromArgb(c.R * 15 \ 16, c.G * 15 \ 16, c.B * 15 \ 16)
             End Sub
         End Class
 
