@@ -49,3 +49,39 @@ Public Module Program
     End Function
 
 End Module
+
+''' <summary>
+''' Drives the main window and its pages as a user does, in this process.
+''' </summary>
+Public Module Window
+
+    ' Opens a new program folder and shows the main window on it, as HeadPiece does after the
+    ' start; there is no automatic backup.
+    Public Function ShowMain() As MainForm
+        Dim dir As String = OpenNew()
+        Globals.Config("DBBackupFolder") = IO.Path.Combine(dir, "none")
+        CurrentState.CustomerId = 0
+        CurrentState.ProjectId = 0
+        MainForm.AppContext = New ApplicationContext()
+        Dim main As New MainForm()
+        main.Show()
+        Return main
+    End Function
+
+    ' Shows the page as the menus do and returns it.
+    Public Function ShowPage(Of T As PageControl)() As T
+        Navigator.ShowPage(GetType(T), False)
+        Application.DoEvents()
+        Return CType(Navigator.GetPage(GetType(T)), T)
+    End Function
+
+    Public Function Control(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return CType(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    Public Sub Click(ByVal parent As Control, ByVal name As String)
+        CType(parent.Controls.Find(name, True)(0), Button).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+End Module
