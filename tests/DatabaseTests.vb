@@ -3,18 +3,6 @@ Imports Xunit
 
 Public Class DatabaseTests
 
-    ' A category, the labour rate A (25) and four parts: a company part, a subcontracted one, a
-    ' Dollar part and an Hour part. Returns the company part's id.
-    Private Function AddParts() As Long
-        Dim db As DBManager = Globals.DBHandle
-        Dim category As Long = db.ExecuteWithIdentity("INSERT INTO part_categories (rank, title) VALUES (1, 'Framing')")
-        Dim company As Long = db.ExecuteWithIdentity("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, unit_cost, labor_rate_letter, hourly_multiplier, material_multiplier) VALUES (" & category & ", 1, 'Stud', 1, 0, 10, 'A', 2, 1.5)")
-        db.Execute("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, unit_cost, material_multiplier) VALUES (" & category & ", 2, 'Roofing', 1, -1, 200, 1.1)")
-        db.Execute("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, unit_cost) VALUES (" & category & ", 3, 'Permit', 5, 0, 0)")
-        db.Execute("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, labor_rate_letter) VALUES (" & category & ", 4, 'Cleanup', 6, 0, 'A')")
-        Return company
-    End Function
-
     Private Shared Function Part(ByVal table As DataTable, ByVal title As String) As DataRow
         Return table.Select("part_title='" & title & "'")(0)
     End Function

@@ -24,7 +24,8 @@ Public Module Program
     ' Opens the folder as MainForm.InitSystem does: settings, skin, database and its tune-up. The
     ' folder's paths are given in full, since this process's StartupPath is the test host's.
     Public Sub Open(ByVal dir As String)
-        Application.CurrentCulture = New Globalization.CultureInfo("en-US")
+        ' What InitGlobals' Application.CurrentCulture does on .NET; Mono takes it from LANG.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
         Globals.Config = New ConfigManager(Path.Combine(dir, "Config.dat"))
         Globals.Config("MainDatabaseFile") = Path.Combine(dir, "Database", "Mirera.mdb")
         Globals.Config("SkinFolder") = Path.Combine(dir, "Skins") & "/"
@@ -37,11 +38,27 @@ Public Module Program
         If Globals.DBHandle.CheckConnection() Then DBAction.TuneUpDbFormat()
     End Sub
 
-    ' A program folder laid out and opened.
+    ' A program folder laid out and opened, with the windows of earlier tests gone.
     Public Function OpenNew() As String
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        MainForm.AppContext = Nothing
         Dim dir As String = LayOut()
         Open(dir)
         Return dir
+    End Function
+
+    ' A category, the labour rate A (25) and four parts: a company part, a subcontracted one, a
+    ' Dollar part and an Hour part. Returns the company part's id.
+    Public Function AddParts() As Long
+        Dim db As DBManager = Globals.DBHandle
+        Dim category As Long = db.ExecuteWithIdentity("INSERT INTO part_categories (rank, title) VALUES (1, 'Framing')")
+        Dim company As Long = db.ExecuteWithIdentity("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, unit_cost, labor_rate_letter, hourly_multiplier, material_multiplier) VALUES (" & category & ", 1, 'Stud', 1, 0, 10, 'A', 2, 1.5)")
+        db.Execute("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, unit_cost, material_multiplier) VALUES (" & category & ", 2, 'Roofing', 1, -1, 200, 1.1)")
+        db.Execute("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, unit_cost) VALUES (" & category & ", 3, 'Permit', 5, 0, 0)")
+        db.Execute("INSERT INTO parts (category_id, rank, title, type_id, is_subcontr_amount, labor_rate_letter) VALUES (" & category & ", 4, 'Cleanup', 6, 0, 'A')")
+        Return company
     End Function
 
     Public Function Scalar(ByVal sql As String) As String
@@ -78,6 +95,17 @@ Public Module Window
     Public Function Control(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
         Return CType(parent.Controls.Find(name, True)(0), T)
     End Function
+
+    ' Types into the box as a user does: the box gets the focus, and loses it when done.
+    Public Sub Type(ByVal parent As Control, ByVal name As String, ByVal text As String)
+        Dim box As Control = parent.Controls.Find(name, True)(0)
+        box.Focus()
+        Application.DoEvents()
+        box.Text = text
+        parent.FindForm().ActiveControl = Nothing
+        box.Parent.Focus()
+        Application.DoEvents()
+    End Sub
 
     Public Sub Click(ByVal parent As Control, ByVal name As String)
         CType(parent.Controls.Find(name, True)(0), Button).PerformClick()

@@ -211,7 +211,7 @@ Partial Public Class ProjectStandardForm
         MarkupChanged = True
     End Sub
 
-    Private Sub tbMarkup_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tbMarkup_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbMarkup.Leave
         ' Reformats the amount as money, e.g. "150" becomes "$150.00". If that changes the text,
         ' TextChanged fires again and sets MarkupChanged.
         tbMarkup.Text = Formats.MoneyToString(Formats.StringToMoney(tbMarkup.Text, 0), "$0.00")
@@ -336,7 +336,7 @@ Partial Public Class ProjectStandardForm
     ''' banker's rounding, so 12.5 becomes 12. A zero total leaves the percent as it is and avoids
     ''' dividing by zero.
     ''' </summary>
-    Private Sub tbMarkup_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tbMarkup_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbMarkup.LostFocus
 
         If Formats.StringToDouble(tbTotal.Text, 0) = 0 Then Exit Sub
         Dim percent As String = CStr(Round(Formats.StringToDouble(tbMarkup.Text, 0) / Formats.StringToDouble(tbTotal.Text, 0) * 100))

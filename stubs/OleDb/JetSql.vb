@@ -35,15 +35,15 @@ Namespace Global.System.Data.OleDb
             code = code.Replace("&", "||")
             code = StringPlus(code, held)
 
-            ' Yes/No values are stored as Jet writes them (-1 or 1 for Yes), so a comparison with
-            ' Yes becomes "not No". The SET list of an UPDATE assigns and is left alone.
+            ' Yes/No values are stored as Jet writes them (-1 or 1 for Yes), so a column compared
+            ' with Yes becomes "not No". The SET list of an UPDATE assigns and is left alone.
             Dim start As Integer = 0
             If Regex.IsMatch(code, "^UPDATE\s", Opts) Then
                 Dim where As Match = Regex.Match(code, "\sWHERE\s", Opts)
                 start = If(where.Success, where.Index, code.Length)
             End If
-            code = code.Substring(0, start) & Regex.Replace(code.Substring(start), "(?<=[\w\)])\s*=\s*(TRUE|-1)\b", " <> 0", Opts)
-            code = Regex.Replace(code, "(?<=[\w\)])\s*=\s*FALSE\b", " = 0", Opts)
+            code = code.Substring(0, start) & Regex.Replace(code.Substring(start), "(?<=\b[A-Za-z_]\w*)\s*=\s*(TRUE|-1)\b", " <> 0", Opts)
+            code = Regex.Replace(code, "(?<=\b[A-Za-z_]\w*)\s*=\s*FALSE\b", " = 0", Opts)
 
             m = Regex.Match(code, "^SELECT\s+(DISTINCT\s+)?TOP\s+(\d+)\s+(.*)$", Opts)
             If m.Success Then code = "SELECT " & m.Groups(1).Value & m.Groups(3).Value & " LIMIT " & m.Groups(2).Value
