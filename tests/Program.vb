@@ -102,8 +102,7 @@ Public Module Window
         box.Focus()
         Application.DoEvents()
         box.Text = text
-        parent.FindForm().ActiveControl = Nothing
-        box.Parent.Focus()
+        box.FindForm().SelectNextControl(box, True, True, True, True)
         Application.DoEvents()
     End Sub
 

@@ -93,6 +93,7 @@ Public Class PartCategoriesForm
         ' not the one it replaced.
         bnSave.WatchChanges(Nothing, CatTable, Nothing, DataRowState.Unchanged)
         CatTable.Columns("id").AutoIncrement = True
+        AddHandler CatTable.ColumnChanged, AddressOf Me.CatTable_ColumnChanged
         dgCategories.DataSource = CatTable
         ' Each reload binds a new table, so the handler is attached to that table's own
         ' binding manager.
@@ -323,6 +324,13 @@ Public Class PartCategoriesForm
     ''' index 0 enables only Down and index 2 only Up. A single row, or an empty table with
     ''' index -1, enables neither.
     ''' </summary>
+    ''' <summary>
+    ''' A category edited in the grid is being renamed, and Close saves it.
+    ''' </summary>
+    Private Sub CatTable_ColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+        CurAction = "renaming"
+    End Sub
+
     Private Sub dgCategories_CurrentChanged(ByVal sender As Object, ByVal ne As System.EventArgs)
 
         Me.bnMoveUp.Enabled = False
