@@ -240,7 +240,7 @@ Public Class ProjectTemplateForm
                 If qty = "" Then qty = "0"
 
                 ' Do inserting
-                Globals.DBHandle.Execute(sql2 & newID & "," & row("part_id") & ", " & qty & ", " & row("type_id") & ", " & row("is_subcontr_amount") & ", " & IIf(TypeOf row("unit_cost") Is System.DBNull, "null", row("unit_cost")) & ", " & Globals.DBHandle.ToSqlNullStr(CStr(row("labor_rate_letter"))) & ", " & IIf(TypeOf row("labor_rate") Is System.DBNull, "null", row("labor_rate")) & ", " & IIf(TypeOf row("install_hours") Is System.DBNull, "null", row("install_hours")) & ", " & IIf(TypeOf row("material_multiplier") Is System.DBNull, "null", row("material_multiplier")) & ", " & IIf(TypeOf row("rough_hours") Is System.DBNull, "null", row("rough_hours")) & ", " & IIf(TypeOf row("rough_hours") Is System.DBNull, "null", row("rough_hours")) & ")")
+                Globals.DBHandle.Execute(sql2 & newID & "," & row("part_id") & ", " & qty & ", " & row("type_id") & ", " & row("is_subcontr_amount") & ", " & IIf(TypeOf row("unit_cost") Is System.DBNull, "null", row("unit_cost")) & ", " & Globals.DBHandle.ToSqlNullStr(CStr(row("labor_rate_letter"))) & ", " & IIf(TypeOf row("labor_rate") Is System.DBNull, "null", row("labor_rate")) & ", " & IIf(TypeOf row("install_hours") Is System.DBNull, "null", row("install_hours")) & ", " & IIf(TypeOf row("material_multiplier") Is System.DBNull, "null", row("material_multiplier")) & ", " & IIf(TypeOf row("rough_hours") Is System.DBNull, "null", row("rough_hours")) & ", " & IIf(TypeOf row("finish_hours") Is System.DBNull, "null", row("finish_hours")) & ")")
             End If
         Next i
 
