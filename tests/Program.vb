@@ -72,6 +72,10 @@ End Module
 ''' </summary>
 Public Module Window
 
+    ' Keeps this thread's message queue ticking: Mono's Application.DoEvents can otherwise wait for
+    ' an event that never comes.
+    Private Ticker As Timer
+
     ' Opens a new program folder and shows the main window on it, as HeadPiece does after the
     ' start; there is no automatic backup.
     Public Function ShowMain() As MainForm
@@ -79,6 +83,9 @@ Public Module Window
         Globals.Config("DBBackupFolder") = IO.Path.Combine(dir, "none")
         CurrentState.CustomerId = 0
         CurrentState.ProjectId = 0
+        If Ticker IsNot Nothing Then Ticker.Dispose()
+        Ticker = New Timer With {.Interval = 50}
+        Ticker.Start()
         MainForm.AppContext = New ApplicationContext()
         Dim main As New MainForm()
         main.Show()

@@ -34,6 +34,7 @@ Public Class CostStatusForm
     End Sub
 
     Private Sub InitInterface()
+        lvPayments.ColumnChanging = New EditableListView.ColumnChangeHandler(AddressOf Comments_Changing)
     End Sub
 
 #End Region

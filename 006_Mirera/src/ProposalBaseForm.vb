@@ -817,17 +817,9 @@ Public Class ProposalBaseForm
                 variantName = "subcontractor"
         End Select
 
-        For Each cur_row In Me.CategoriesTable.Rows
-            included = cur_row("included")
-            Me.lbCategories.Items.Add(cur_row("title"), False)
-        Next
         Me.CheckedCategoriesTable = Globals.DBHandle.GetDataTable("SELECT * FROM report_categories WHERE project_id=" + CStr(projectId) + " AND report_type=" + Globals.DBHandle.ToSqlStr(variantName), True, False)
         If Me.CheckedCategoriesTable.Rows.Count > 0 Then
             isCustomCategorySelectionChecked = True
-            For Each cur_row In Me.CategoriesTable.Rows
-                included = cur_row("included")
-                Me.lbCategories.Items.Add(cur_row("title"), False)
-            Next
             If Not CheckedCategories.Contains(projectId) Then
                 CheckedCategories.Add(projectId, New Hashtable)
             End If
@@ -837,6 +829,11 @@ Public Class ProposalBaseForm
                 Else
                     CheckedCategories(projectId)(CLng(cur_row("category_id"))) = cur_row.item("include")
                 End If
+            Next
+            ' Each category is ticked as its stored choice says; one with no choice is not.
+            For Each cur_row In Me.CategoriesTable.Rows
+                included = CheckedCategories(projectId)(CLng(cur_row("id")))
+                Me.lbCategories.Items.Add(cur_row("title"), included)
             Next
         Else
             For Each cur_row In Me.CategoriesTable.Rows
@@ -861,11 +858,11 @@ _CustomCheckedCategoryPopulateEnd:
     End Sub
 
     ''' <summary>
-    ''' Custom mode reuses PopulateCategories, which applies stored custom choices when they exist.
+    ''' Custom mode shows the stored custom choices when they exist, else the database defaults.
     ''' </summary>
     Private Sub rbCustom_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rbCustom.CheckedChanged
-        If Me.rbCustom.Checked Then
-            Me.PopulateCategories(Me.CurProjectId)
+        If Me.rbCustom.Checked And Len(Me.CurProjectId) > 0 Then
+            Me.PopulateCustomCheckedCategory(Me.CurProjectId)
         End If
     End Sub
 

@@ -1,6 +1,6 @@
 ' Stand-in for ASK.WinControls.ListViewControls.CheckedListView, an outside control that no package
 ' serves. A ListView whose columns listed in Boxes (True for a column that shows check boxes) draw a
-' check box in each row; clicking a box toggles it and raises Checked.
+' check box in each row; clicking a box toggles it, and a box that changes raises Checked.
 Imports System.Collections.Generic
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -42,9 +42,11 @@ Namespace Global.ASK.WinControls.ListViewControls
 
         Public Sub SetChecked(ByVal row As Integer, ByVal column As Integer, ByVal value As Boolean)
             Dim item As ListViewItem = Items(row)
+            If GetChecked(row, column) = value Then Return
             If Not _checked.ContainsKey(item) Then _checked(item) = New HashSet(Of Integer)
             If value Then _checked(item).Add(column) Else _checked(item).Remove(column)
             Invalidate()
+            RaiseEvent Checked(Me, New CheckedEventArgs(row, column, value))
         End Sub
 
         Private Function HasBox(ByVal column As Integer) As Boolean
@@ -80,17 +82,11 @@ Namespace Global.ASK.WinControls.ListViewControls
             For column As Integer = 0 To Columns.Count - 1
                 Dim width As Integer = Columns(column).Width
                 If e.X >= left AndAlso e.X < left + width Then
-                    If HasBox(column) AndAlso e.X <= left + CheckBoxWidth + 4 Then ToggleBox(item.Index, column)
+                    If HasBox(column) AndAlso e.X <= left + CheckBoxWidth + 4 Then SetChecked(item.Index, column, Not GetChecked(item.Index, column))
                     Return
                 End If
                 left += width
             Next
-        End Sub
-
-        Private Sub ToggleBox(ByVal row As Integer, ByVal column As Integer)
-            Dim value As Boolean = Not GetChecked(row, column)
-            SetChecked(row, column, value)
-            RaiseEvent Checked(Me, New CheckedEventArgs(row, column, value))
         End Sub
     End Class
 

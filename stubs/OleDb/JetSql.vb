@@ -72,7 +72,7 @@ Namespace Global.System.Data.OleDb
 
             ' A stored query used as a table becomes its SELECT, with the same arguments.
             For Each name As String In conn.ProcedureNames()
-                code = Regex.Replace(code, "\b(FROM|JOIN)(\s*\(*\s*)" & name & "\b(\s+AS\s)?", _
+                code = Regex.Replace(code, "(\bFROM|\bJOIN|,)(\s*\(*\s*)" & name & "\b(\s+AS\s)?", _
                     Function(r As Match) r.Groups(1).Value & r.Groups(2).Value & HoldText("(" & Translate(Expand(name, "", conn, args), conn, args) & ")", held) & If(r.Groups(3).Success, r.Groups(3).Value, " AS " & name & " "), Opts)
             Next
 
