@@ -38,6 +38,9 @@ Public Module Program
         If Globals.DBHandle.CheckConnection() Then DBAction.TuneUpDbFormat()
     End Sub
 
+    ' The folder that OpenNew laid out last.
+    Public Folder As String
+
     ' A program folder laid out and opened, with the windows of earlier tests gone.
     Public Function OpenNew() As String
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -46,6 +49,7 @@ Public Module Program
         MainForm.AppContext = Nothing
         Dim dir As String = LayOut()
         Open(dir)
+        Folder = dir
         Return dir
     End Function
 
