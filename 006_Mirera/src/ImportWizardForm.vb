@@ -570,6 +570,9 @@ Public Class ImportWizardForm
 
         Next
 
+        ' The parts are imported, so closing the wizard tells the other pages.
+        UpdatePerformed = True
+
         ' Counts all non-deleted parts after the import; the unchanged count below is derived
         ' from this total.
         sql = "SELECT COUNT(*) FROM parts WHERE " & _

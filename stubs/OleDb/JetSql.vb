@@ -31,6 +31,19 @@ Namespace Global.System.Data.OleDb
             Dim held As New List(Of String)
             Dim code As String = Hold(sql, held)
 
+            ' A Jet text table, [Text;...;DATABASE=<folder>].[<file>], is a CSV file: written by
+            ' SELECT ... INTO it, read into a temporary table otherwise.
+            m = Regex.Match(code, "^SELECT\s+(.+?)\s+INTO\s+" & ChrW(1) & "(\d+)" & ChrW(1) & "\." & ChrW(1) & "(\d+)" & ChrW(1) & "\s+FROM\s+(.+)$", Opts)
+            If m.Success AndAlso held(CInt(m.Groups(2).Value)).StartsWith("[Text;", StringComparison.OrdinalIgnoreCase) Then
+                TextFile.Write(TextPath(held(CInt(m.Groups(2).Value)), held(CInt(m.Groups(3).Value))), _
+                    Translate(Restore("SELECT " & m.Groups(1).Value & " FROM " & m.Groups(4).Value, held), conn, args), conn)
+                Return "SELECT 0 WHERE 0"
+            End If
+            code = Regex.Replace(code, ChrW(1) & "(\d+)" & ChrW(1) & "\." & ChrW(1) & "(\d+)" & ChrW(1), _
+                Function(r As Match) If(held(CInt(r.Groups(1).Value)).StartsWith("[Text;", StringComparison.OrdinalIgnoreCase), _
+                    TextFile.Read(TextPath(held(CInt(r.Groups(1).Value)), held(CInt(r.Groups(2).Value))), _
+                        held(CInt(r.Groups(1).Value)).IndexOf("HDR=NO", StringComparison.OrdinalIgnoreCase) < 0, conn), r.Value))
+
             code = Regex.Replace(code, "@@IDENTITY", "last_insert_rowid()", Opts)
             code = code.Replace("&", "||")
             code = StringPlus(code, held)
@@ -77,6 +90,12 @@ Namespace Global.System.Data.OleDb
             Next
 
             Return Restore(code, held)
+        End Function
+
+        ' The file of a text table: the DATABASE folder of its properties and its name.
+        Private Shared Function TextPath(ByVal properties As String, ByVal name As String) As String
+            Dim folder As Match = Regex.Match(properties, "DATABASE=([^;\]]*)", RegexOptions.IgnoreCase)
+            Return IO.Path.Combine(folder.Groups(1).Value.Replace("\", "/"), name.Trim("["c, "]"c))
         End Function
 
         ' The body of a stored query with its PARAMETERS given: by position from the EXECUTE
