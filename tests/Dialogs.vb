@@ -21,6 +21,8 @@ Public Class Dialogs
     End Sub
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
+        ' A dialog shown again (a file dialog keeps its window) is new again.
+        Answered.RemoveAll(Function(f) Not f.Visible)
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
             If f.Modal AndAlso f.Visible AndAlso Not Answered.Contains(f) Then
                 Answered.Add(f)
@@ -39,6 +41,14 @@ Public Class Dialogs
         Next
         Return text
     End Function
+
+    ' Types the path into an open file dialog and presses its Open or Save button, as a user does.
+    Public Shared Sub Choose(ByVal dialog As FileDialog, ByVal path As String)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), Control).Text = path
+        Dim button As Button = CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button)
+        button.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
+    End Sub
 
     ' The first control of that name on the form, at any depth.
     Public Shared Function Find(ByVal parent As Control, ByVal name As String) As Control

@@ -22,14 +22,15 @@ Public Module Program
     End Function
 
     ' Opens the folder as MainForm.InitSystem does: settings, skin, database and its tune-up. The
-    ' folder's paths are given in full, since this process's StartupPath is the test host's.
+    ' folder's paths are given in full, as the program writes them (MONO_IOMAP=all reads them),
+    ' since this process's StartupPath is the test host's.
     Public Sub Open(ByVal dir As String)
         ' What InitGlobals' Application.CurrentCulture does on .NET; Mono takes it from LANG.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
         Globals.Config = New ConfigManager(Path.Combine(dir, "Config.dat"))
-        Globals.Config("MainDatabaseFile") = Path.Combine(dir, "Database", "Mirera.mdb")
-        Globals.Config("SkinFolder") = Path.Combine(dir, "Skins") & "/"
-        Globals.Config("DBBackupFolder") = Path.Combine(dir, "Database") & "/"
+        Globals.Config("MainDatabaseFile") = dir & "\Database\Mirera.mdb"
+        Globals.Config("SkinFolder") = dir & "\Skins\"
+        Globals.Config("DBBackupFolder") = dir & "\Database\"
         Globals.Config("DefaultImageFolder") = dir
         Globals.DBHandle = New DBManager
         Globals.Database = New DatabaseWrap(False)

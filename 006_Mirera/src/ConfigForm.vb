@@ -82,7 +82,7 @@ Public Class ConfigForm
 
             ' Keeps only the file name, for example "C:\Skins\Blue.skin" becomes "Blue.skin",
             ' which is the form CurrentSkin is compared in.
-            skinfiles(i) = skinfiles(i).Substring(skinfiles(i).LastIndexOf("\") + 1)
+            skinfiles(i) = System.IO.Path.GetFileName(skinfiles(i))
 
             If skinfiles(i) = Globals.Config.Item("CurrentSkin") Then
                 CurrentSkinId = i

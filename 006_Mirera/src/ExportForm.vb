@@ -42,6 +42,14 @@ Public Class ExportForm
     End Function
 
     ''' <summary>
+    ''' The price of one unit of a line: its total over its quantity.
+    ''' </summary>
+    Private Shared Function UnitPrice(ByVal part As DataRow) As String
+        If TypeOf part("total_cost") Is DBNull OrElse CLng(part("qty")) = 0 Then Return Amount(part("total_cost"))
+        Return Amount(CDec(part("total_cost")) / CLng(part("qty")))
+    End Function
+
+    ''' <summary>
     ''' QuickBooks item names are at most 31 characters; a part is named by its part code, or by its
     ''' title when it has none.
     ''' </summary>
@@ -73,7 +81,7 @@ Public Class ExportForm
 
             w.WriteLine(IifRow("!INVITEM", "NAME", "INVITEMTYPE", "DESC", "PRICE"))
             For Each part As DataRow In parts.Rows
-                w.WriteLine(IifRow("INVITEM", ItemName(part), "OTHC", part("part_title"), Amount(part("company_unit_cost") + part("subcont_unit_cost"))))
+                w.WriteLine(IifRow("INVITEM", ItemName(part), "OTHC", part("part_title"), UnitPrice(part)))
                 total += CDec(IIf(TypeOf part("total_cost") Is DBNull, 0D, part("total_cost")))
             Next
             If markup <> 0 Then w.WriteLine(IifRow("INVITEM", "Markup", "OTHC", "Markup", ""))
@@ -84,7 +92,7 @@ Public Class ExportForm
             w.WriteLine(IifRow("TRNS", "ESTIMATE", day, "Estimates", name, Amount(total), project("id"), project("title")))
             For Each part As DataRow In parts.Rows
                 w.WriteLine(IifRow("SPL", "ESTIMATE", day, "Estimates", "", "-" & Amount(part("total_cost")), "-" & part("qty").ToString(), _
-                    Amount(part("company_unit_cost") + part("subcont_unit_cost")), ItemName(part), part("part_title")))
+                    UnitPrice(part), ItemName(part), part("part_title")))
             Next
             If markup <> 0 Then w.WriteLine(IifRow("SPL", "ESTIMATE", day, "Estimates", "", Amount(-markup), "", "", "Markup", "Markup"))
             w.WriteLine(IifRow("ENDTRNS"))
