@@ -292,8 +292,25 @@ End Sub
 	Private Sub InitialUpdatesForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 		MakeVisible(1)
+		StartGetFiles()
 
  End Sub
+
+	''' <summary>
+	''' Asks the subscription service for the update at UpdateURL in the background: GetFiles1 runs
+	''' on Thread1, and its ThreadDone downloads the listed files and shows the state; tmrStart
+	''' shows the state if the answer is slow.
+	''' </summary>
+	Private Sub StartGetFiles()
+		GetFiles1 = New GetPriceUpdateFiles
+		GetFiles1.ID = 1
+		GetFiles1.URI = UpdateURL
+		GetFiles1.URLcheck = ConfigurationSettings.AppSettings("PriceUpdate").ToString
+		Thread1 = New Thread(AddressOf GetFiles1.GetFiles)
+		Thread1.IsBackground = True
+		tmrStart.Start()
+		Thread1.Start()
+	End Sub
 
 
 	Private Sub pnStep1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnStep1.Paint
@@ -723,7 +740,8 @@ End Sub
 			End If
 		End If
 		If Not bStillActive Then
-			ShowState("CheckTreadState")
+			' ThreadDone comes on the worker's thread; the state is shown on the form's own.
+			BeginInvoke(New Action(Of String)(AddressOf ShowState), "CheckTreadState")
 		End If
 	End Sub
 
