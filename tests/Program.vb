@@ -118,6 +118,13 @@ Public Module Window
         Application.DoEvents()
     End Sub
 
+    ' Chooses the entry of that text in the list, as a user does.
+    Public Function Pick(ByVal box As ComboBox, ByVal text As String) As ComboBox
+        box.SelectedIndex = box.FindStringExact(text)
+        Application.DoEvents()
+        Return box
+    End Function
+
     Public Sub Click(ByVal parent As Control, ByVal name As String)
         CType(parent.Controls.Find(name, True)(0), Button).PerformClick()
         Application.DoEvents()

@@ -6,12 +6,6 @@ Imports Xunit
 
 Public Class ReportsTests
 
-    Private Shared Function Pick(ByVal box As ComboBox, ByVal text As String) As ComboBox
-        box.SelectedIndex = box.FindStringExact(text)
-        Application.DoEvents()
-        Return box
-    End Function
-
     ' A customer with two projects (House: 3 Stud and 1 Roofing; Garage: 1 Permit), an accepted
     ' and a declined alternate of House, and a component; House is loaded.
     Private Function OpenCustomer() As Long

@@ -13,12 +13,6 @@ Public Class TemplatesTests
         Next
     End Sub
 
-    Private Shared Function Pick(ByVal box As ComboBox, ByVal text As String) As ComboBox
-        box.SelectedIndex = box.FindStringExact(text)
-        Application.DoEvents()
-        Return box
-    End Function
-
     ' A template "Deck" with Stud (2 fixed + 1.5 per unit) and Cleanup (one every 4 units).
     Private Shared Function AddTemplate() As Long
         Dim template As Long = Globals.DBHandle.ExecuteWithIdentity("INSERT INTO templates (title, type_id) VALUES ('Deck', 2)")
