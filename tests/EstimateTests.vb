@@ -19,12 +19,7 @@ Public Class EstimateTests
 
     ' Picks the part in the flat view, types the quantity and presses Add Part.
     Private Sub AddPart(ByVal page As ProjectStandardForm, ByVal title As String, ByVal qty As String)
-        Control(Of RadioButton)(page, "rbFlat").Checked = True
-        Dim parts As ListView = Control(Of ListView)(page, "lvParts")
-        parts.SelectedItems.Clear()
-        For Each item As ListViewItem In parts.Items
-            If item.Text = title Then item.Selected = True
-        Next
+        PickPart(page, title)
         Control(Of TextBox)(page, "tbQty").Text = qty
         Click(page, "bnAddPart")
     End Sub

@@ -118,6 +118,16 @@ Public Module Window
         Application.DoEvents()
     End Sub
 
+    ' Picks the part in a page's flat part list, as a user does.
+    Public Sub PickPart(ByVal page As Control, ByVal title As String)
+        Control(Of RadioButton)(page, "rbFlat").Checked = True
+        Dim parts As ListView = Control(Of ListView)(page, "lvParts")
+        parts.SelectedItems.Clear()
+        For Each item As ListViewItem In parts.Items
+            If item.Text = title Then item.Selected = True
+        Next
+    End Sub
+
     ' Chooses the entry of that text in the list, as a user does.
     Public Function Pick(ByVal box As ComboBox, ByVal text As String) As ComboBox
         box.SelectedIndex = box.FindStringExact(text)

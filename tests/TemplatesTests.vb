@@ -4,15 +4,6 @@ Imports Xunit
 
 Public Class TemplatesTests
 
-    Private Shared Sub PickPart(ByVal page As Control, ByVal title As String)
-        Control(Of RadioButton)(page, "rbFlat").Checked = True
-        Dim parts As ListView = Control(Of ListView)(page, "lvParts")
-        parts.SelectedItems.Clear()
-        For Each item As ListViewItem In parts.Items
-            If item.Text = title Then item.Selected = True
-        Next
-    End Sub
-
     ' A template "Deck" with Stud (2 fixed + 1.5 per unit) and Cleanup (one every 4 units).
     Private Shared Function AddTemplate() As Long
         Dim template As Long = Globals.DBHandle.ExecuteWithIdentity("INSERT INTO templates (title, type_id) VALUES ('Deck', 2)")

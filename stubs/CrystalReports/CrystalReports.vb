@@ -189,12 +189,6 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
             _data = data
         End Sub
 
-        Public ReadOnly Property DataSource() As Object
-            Get
-                Return _data
-            End Get
-        End Property
-
         Public Sub Refresh()
         End Sub
 
