@@ -6,9 +6,18 @@ Imports System.Collections.Generic
 
 Public Module Helpers
 
-    ' A new empty folder under the system's temporary folder.
+    ' The tests' folders lie in one folder under the system's temporary folder, which each run
+    ' empties first.
+    Private ReadOnly Root As String = Emptied(Path.Combine(Path.GetTempPath(), "mirera-tests"))
+
+    Private Function Emptied(ByVal dir As String) As String
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Return dir
+    End Function
+
+    ' A new empty folder.
     Public Function NewFolder() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "mirera-test-" & Guid.NewGuid().ToString("N"))
+        Dim dir As String = Path.Combine(Root, Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Return dir
     End Function

@@ -8,16 +8,12 @@ Imports Xunit
 ''' </summary>
 Public Module Program
 
-    ' A new program folder: Mirera.exe with its libraries, then what the installer stand-in lays
-    ' out beside it (Config.dat, the skin and the database).
+    ' A new program folder as the installer stand-in lays it out: Config.dat, the skin and the
+    ' database.
     Public Function LayOut() As String
         Dim dir As String = NewFolder()
-        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
-        For Each file As String In Directory.GetFiles(bin)
-            If Path.GetFileName(file).StartsWith("Mirera.exe") OrElse file.EndsWith(".dll") Then IO.File.Copy(file, Path.Combine(dir, Path.GetFileName(file)))
-        Next
         Dim output As String = Nothing
-        Assert.Equal(0, RunMono("mono", """" & Path.Combine(bin, "Installer.exe") & """ """ & dir & """", Nothing, output))
+        Assert.Equal(0, RunMono("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Installer.exe") & """ """ & dir & """", Nothing, output))
         Return dir
     End Function
 
@@ -42,8 +38,16 @@ Public Module Program
     ' The folder that OpenNew laid out last.
     Public Folder As String
 
-    ' A program folder laid out and opened, with the windows of earlier tests gone.
+    Private Hooked As Boolean
+
+    ' A program folder laid out and opened, with the windows of earlier tests gone. An error in an
+    ' event fails the test where it happens: Mono would otherwise print it and close every window,
+    ' and a second error while it does so ends the whole test run.
     Public Function OpenNew() As String
+        If Not Hooked Then
+            AddHandler Application.ThreadException, Sub(sender, e) Throw New InvalidOperationException("Error in an event: " & e.Exception.Message, e.Exception)
+            Hooked = True
+        End If
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next

@@ -7,8 +7,12 @@ Imports Xunit
 
 Public Class StartTests
 
-    ' Starts Mirera.exe in its folder as its users do, on this test's display.
+    ' Installs Mirera.exe with its libraries into the laid-out folder and starts it there as its
+    ' users do, on this test's display.
     Private Shared Function Start(ByVal dir As String, ByVal registry As String) As Process
+        For Each file As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
+            If Path.GetFileName(file).StartsWith("Mirera.exe") OrElse file.EndsWith(".dll") Then IO.File.Copy(file, Path.Combine(dir, Path.GetFileName(file)))
+        Next
         Dim psi As New ProcessStartInfo("mono", "Mirera.exe")
         psi.UseShellExecute = False
         psi.WorkingDirectory = dir

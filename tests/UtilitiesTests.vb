@@ -56,6 +56,8 @@ Public Class UtilitiesTests
         ShowMain()
         Dim backup As New BackupRestoreForm(BackupRestoreForm.Action.Backup)
         backup.Show()
+        ' Mono's file dialog would open in the folder that it last showed, which may be gone.
+        backup.dlgSave.InitialDirectory = Folder
         Dim shown As Integer = 0
         Using dialogs As New Dialogs(Sub(f As Form)
                                          shown += 1
