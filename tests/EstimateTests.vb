@@ -48,6 +48,38 @@ Public Class EstimateTests
     End Sub
 
     <Fact>
+    Public Sub TheMarkupPercentIsKeptWhenTheProjectIsLoadedAgain()
+        Dim page As ProjectStandardForm = OpenEstimate()
+        AddPart(page, "Stud", "10")
+        Control(Of NumericUpDown)(page, "udPercentMarkup").Value = 10
+        Click(page, "bnSave")
+
+        Click(ShowPage(Of CustomersForm)(), "bnLoad")
+        page = CType(Navigator.ActivePage, ProjectStandardForm)
+        Assert.Equal(10D, Control(Of NumericUpDown)(page, "udPercentMarkup").Value)
+        AddPart(page, "Stud", "1")
+
+        Assert.Equal("10.0|71.5", Scalar("SELECT markup_percent || '|' || markup FROM projects WHERE id=" & CurrentState.ProjectId))
+    End Sub
+
+    <Fact>
+    Public Sub TheQuantityBoxShowsWhatIsTyped()
+        Dim page As ProjectStandardForm = OpenEstimate()
+        AddPart(page, "Stud", "3")
+        Dim lines As EditableListView = Control(Of EditableListView)(page, "lvDetails")
+        lines.Items(0).Selected = True
+
+        Click(page, "bnChange")
+        lines.EditBox.Text = ""
+        Dim empty As String = Shown(lines.EditBox)
+        lines.EditBox.Text = "88"
+        Assert.NotEqual(empty, Shown(lines.EditBox))
+        lines.CommitEdit()
+
+        Assert.Equal("88", Scalar("SELECT qty FROM project_parts"))
+    End Sub
+
+    <Fact>
     Public Sub AddingACataloguePartAddsItsLine()
         Dim page As ProjectStandardForm = OpenEstimate()
 
@@ -116,6 +148,7 @@ Public Class EstimateTests
         Assert.Equal(2, Control(Of ListView)(page, "lvAlts").Items.Count)
         Assert.Equal("$65.00", Text(page, "tbBaseBid"))
         Assert.Equal("$115.00", Text(page, "tbAltBaseBid"))
+        Assert.Equal("$115.00", Text(page, "tbAltTotal"))
         Assert.Equal(2, Globals.DBHandle.GetDataTable("SELECT * FROM project_parts WHERE project_id IN (SELECT id FROM projects WHERE is_alternate=-1)").Rows.Count)
     End Sub
 

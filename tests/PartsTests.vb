@@ -98,16 +98,54 @@ Public Class PartsTests
     End Sub
 
     <Fact>
-    Public Sub DeletedPartsLeaveTheCatalogue()
+    Public Sub TheGridShowsThePartsOfTheChosenCategory()
         Dim page As PartsForm = OpenParts()
-        SelectPart(page, "Permit")
+        Globals.DBHandle.Execute("INSERT INTO part_categories (rank, title) VALUES (2, 'Paint')")
+        Navigator.SyncAll(Navigator.SyncMessage.CategoryChanged)
+        Dim grid As GridView = Control(Of GridView)(page, "gvParts")
 
+        Pick(Control(Of ComboBox)(page, "cbCategories"), "Paint")
+        Pick(Control(Of ComboBox)(page, "cbCategories"), "Framing")
+        ClickCell(grid, 3, 1)
+
+        Assert.Equal(4, grid.VisibleRowCount)
+        Assert.Equal("Cleanup", grid(3, 1))
+    End Sub
+
+    <Fact>
+    Public Sub PartsAreDeletedByTheButtonAndNotByTheDeleteKey()
+        Dim page As PartsForm = OpenParts()
+        Dim grid As GridView = Control(Of GridView)(page, "gvParts")
+        ClickCell(grid, 0, 1)
+        PressKey(grid, Keys.Delete)
+        Assert.Equal("4", Scalar("SELECT COUNT(*) FROM parts"))
+
+        ' The last listed part; the grid takes clicks on the rows that stay.
+        ClickCell(grid, 3, 1)
         Using New Dialogs()
             Click(page, "btDeletePart")
         End Using
+        ClickCell(grid, 0, 1)
 
-        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM parts WHERE title='Permit'"))
-        Assert.Null(GridRow(page, "Permit"))
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM parts WHERE title='Cleanup'"))
+        Assert.Null(GridRow(page, "Cleanup"))
+        Assert.Equal("Permit", grid(2, 1))
+    End Sub
+
+    <Fact>
+    Public Sub TheLabourLetterIsPickedInTheGrid()
+        Dim page As PartsForm = OpenParts()
+        Dim grid As GridView = Control(Of GridView)(page, "gvParts")
+        Dim letters As ComboBox = CType(grid.TableStyles(0).GridColumnStyles("Rate"), GridViewComboBoxColumn).ComboBox
+
+        ClickCell(grid, 0, 6)
+        Assert.True(letters.Visible)
+        Assert.Equal("A", letters.Text)
+        Pick(letters, "B")
+        ClickCell(grid, 1, 1)
+        Click(page, "bnSaveParts")
+
+        Assert.Equal("B", Scalar("SELECT labor_rate_letter FROM parts WHERE title='Stud'"))
     End Sub
 
     <Fact>

@@ -17,20 +17,20 @@ Public Module Program
         Return dir
     End Function
 
-    ' Opens the folder as MainForm.InitSystem does: settings, skin, database and its tune-up. The
-    ' folder's paths are given in full, as the program writes them (MONO_IOMAP=all reads them),
-    ' since this process's StartupPath is the test host's.
+    ' Opens the folder as MainForm.InitSystem does: InitGlobals, skin, database and its tune-up.
+    ' InitGlobals reads the settings beside the test host, a copy of the folder's for that moment;
+    ' the folder's own are then read, with their paths given in full, as the program writes them
+    ' (MONO_IOMAP=all reads them), since this process's StartupPath is the test host's.
     Public Sub Open(ByVal dir As String)
-        ' What InitGlobals' Application.CurrentCulture does on .NET; Mono takes it from LANG.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Dim copy As String = Path.Combine(Application.StartupPath, "Config.dat")
+        File.Copy(Path.Combine(dir, "Config.dat"), copy, True)
+        Globals.InitGlobals()
+        File.Delete(copy)
         Globals.Config = New ConfigManager(Path.Combine(dir, "Config.dat"))
         Globals.Config("MainDatabaseFile") = dir & "\Database\Mirera.mdb"
         Globals.Config("SkinFolder") = dir & "\Skins\"
         Globals.Config("DBBackupFolder") = dir & "\Database\"
         Globals.Config("DefaultImageFolder") = dir
-        Globals.DBHandle = New DBManager
-        Globals.Database = New DatabaseWrap(False)
-        Globals.IsDesignMode = False
         Skin.InitFromResources(Globals.Config("SkinFolder") & Globals.Config("CurrentSkin"))
         If Globals.DBHandle.CheckConnection() Then DBAction.TuneUpDbFormat()
     End Sub
@@ -143,5 +143,41 @@ Public Module Window
         CType(parent.Controls.Find(name, True)(0), Button).PerformClick()
         Application.DoEvents()
     End Sub
+
+    ' Presses and releases the mouse over the grid's cell, as a click on it does.
+    Public Sub ClickCell(ByVal grid As DataGrid, ByVal row As Integer, ByVal column As Integer)
+        Dim cell As Drawing.Rectangle = grid.GetCellBounds(row, column)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, cell.Left + cell.Width \ 2, cell.Top + cell.Height \ 2, 0)
+        For Each handler As String In New String() {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {e})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ' Presses the key in the control, as the keyboard does (WM_KEYDOWN).
+    Public Sub PressKey(ByVal target As Control, ByVal key As Keys)
+        target.PreProcessMessage(Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero))
+        Application.DoEvents()
+    End Sub
+
+    ' The pixels that the screen shows over the control.
+    Public Function Shown(ByVal target As Control) As String
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+        Dim pixels As New Text.StringBuilder()
+        Using picture As New Drawing.Bitmap(target.Width, target.Height)
+            Using g As Drawing.Graphics = Drawing.Graphics.FromImage(picture)
+                g.CopyFromScreen(target.PointToScreen(Drawing.Point.Empty), Drawing.Point.Empty, picture.Size)
+            End Using
+            For x As Integer = 0 To picture.Width - 1
+                For y As Integer = 0 To picture.Height - 1
+                    pixels.Append(picture.GetPixel(x, y).ToArgb()).Append(","c)
+                Next
+            Next
+        End Using
+        Return pixels.ToString()
+    End Function
 
 End Module

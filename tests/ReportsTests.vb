@@ -116,6 +116,28 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub CustomCategoryChoicesAreKept()
+        OpenCustomer()
+        Boilerplate()
+        Navigator.ShowPage(GetType(PreliminaryForm), False)
+        Application.DoEvents()
+        Dim page As PreliminaryForm = CType(Navigator.ActivePage, PreliminaryForm)
+        Dim categories As CheckedListBox = Control(Of CheckedListBox)(page, "lbCategories")
+
+        Control(Of RadioButton)(page, "rbCustom").Checked = True
+        Assert.Equal(CheckState.Checked, categories.GetItemCheckState(0))
+        categories.SetItemChecked(0, False)
+        Navigator.SyncAll(Navigator.SyncMessage.Close)
+        Assert.Equal("preliminary|0", Scalar("SELECT report_type || '|' || include FROM report_categories"))
+
+        Navigator.ShowPage(GetType(PreliminaryForm), True)
+        Application.DoEvents()
+        page = CType(Navigator.ActivePage, PreliminaryForm)
+        Assert.True(Control(Of RadioButton)(page, "rbCustom").Checked)
+        Assert.Equal(CheckState.Unchecked, Control(Of CheckedListBox)(page, "lbCategories").GetItemCheckState(0))
+    End Sub
+
+    <Fact>
     Public Sub GroupedProjectsMakeOneProject()
         Dim garage As Long = OpenCustomer()
         Dim page As BoilerplateForm = Boilerplate()
@@ -169,7 +191,13 @@ Public Class ReportsTests
             Type(page, "tbComment", "Check")
             Click(page, "bnSave")
         Next
-        Assert.Equal(2, Control(Of ListView)(page, "lvPayments").Items.Count)
+        Dim payments As EditableListView = Control(Of EditableListView)(page, "lvPayments")
+        Assert.Equal(2, payments.Items.Count)
+        ' A comment typed over the list.
+        payments.BeginEdit(payments.Items(1))
+        payments.EditBox.Text = "Check 1024"
+        payments.CommitEdit()
+        Assert.Equal("Check 1024", Scalar("SELECT comment FROM payments WHERE amount=250.5"))
 
         Click(page, "bnPrint")
         Assert.Contains("PaidToDate: 350.5", Viewer())

@@ -17,7 +17,6 @@ Public Class StartTests
         psi.UseShellExecute = False
         psi.WorkingDirectory = dir
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        psi.EnvironmentVariables("LANG") = "en_US.UTF-8"
         psi.EnvironmentVariables("MONO_REGISTRY_PATH") = registry
         Return Process.Start(psi)
     End Function

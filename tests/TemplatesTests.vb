@@ -20,6 +20,8 @@ Public Class TemplatesTests
         Dim page As TemplatesForm = ShowPage(Of TemplatesForm)()
 
         Click(page, "bnNew")
+        ' End in the grid of the new template, which has no parts yet.
+        PressKey(Control(Of GridView)(page, "gvParts"), Keys.End)
         Type(page, "tbTitle", "Porch")
         Type(page, "tbDescription", "Front porch")
         Pick(Control(Of ComboBox)(page, "cbUnitTypes"), "sq feet")
@@ -93,6 +95,19 @@ Public Class TemplatesTests
 
         Click(page, "bnClearQty")
         Assert.Equal("", parts.Items(0).SubItems(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub TheTemplateTotalKeepsTheCents()
+        Dim page As ProjectTemplateForm = OpenTemplateView()
+        Globals.DBHandle.Execute("UPDATE parts SET unit_cost=10.5 WHERE title='Stud'")
+        Pick(Control(Of ComboBox)(page, "cbTemplates"), "")
+        Pick(Control(Of ComboBox)(page, "cbTemplates"), "Deck")
+
+        Click(page, "bnCalcQty")
+
+        ' Stud: 17 x (10.50 x 1.5 + 2 x 25) = 1,117.75; Cleanup: 2 x 25.
+        Assert.Equal("$1,167.75", Control(Of TextBox)(page, "tbTotal").Text)
     End Sub
 
     <Fact>

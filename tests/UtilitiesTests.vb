@@ -52,25 +52,33 @@ Public Class UtilitiesTests
     End Sub
 
     <Fact>
-    Public Sub ABackupOntoTheLiveDatabaseIsRefused()
+    Public Sub BackupAndRestoreRefuseTheLiveDatabase()
         ShowMain()
-        Dim backup As New BackupRestoreForm(BackupRestoreForm.Action.Backup)
-        backup.Show()
-        ' Mono's file dialog would open in the folder that it last showed, which may be gone.
-        backup.dlgSave.InitialDirectory = Folder
-        Dim shown As Integer = 0
-        Using dialogs As New Dialogs(Sub(f As Form)
-                                         shown += 1
-                                         If shown = 1 Then
-                                             Dialogs.Choose(backup.dlgSave, Globals.Config("MainDatabaseFile"))
-                                         Else
-                                             f.DialogResult = If(f.GetType().Name = "DialogForm", DialogResult.Cancel, DialogResult.Yes)
-                                         End If
-                                     End Sub)
-            Click(backup, "bnBackupBrowse")
-            Assert.Contains(dialogs.Seen, Function(s) s.Contains("cannot overwrite source database"))
-        End Using
-        Assert.NotEqual(Globals.Config("MainDatabaseFile"), backup.tbBackupPath.Text)
+        ' The file dialogs give the path with forward slashes.
+        Dim live As String = CStr(Globals.Config("MainDatabaseFile")).Replace("\", "/")
+        Dim size As Long = New FileInfo(live).Length
+        For Each action As BackupRestoreForm.Action In New BackupRestoreForm.Action() {BackupRestoreForm.Action.Backup, BackupRestoreForm.Action.Restore}
+            Dim form As New BackupRestoreForm(action)
+            form.Show()
+            Dim dialog As FileDialog = If(action = BackupRestoreForm.Action.Backup, CType(form.dlgSave, FileDialog), form.dlgOpen)
+            ' Mono's file dialog would open in the folder that it last showed, which may be gone.
+            dialog.InitialDirectory = Folder
+            Dim shown As Integer = 0
+            Using dialogs As New Dialogs(Sub(f As Form)
+                                             shown += 1
+                                             If shown = 1 Then
+                                                 Dialogs.Choose(dialog, live)
+                                             Else
+                                                 f.DialogResult = If(f.GetType().Name = "DialogForm", DialogResult.Cancel, DialogResult.Yes)
+                                             End If
+                                         End Sub)
+                Click(form, If(action = BackupRestoreForm.Action.Backup, "bnBackupBrowse", "bnRestoreBrowse"))
+                Assert.Contains(dialogs.Seen, Function(s) s.Contains(If(action = BackupRestoreForm.Action.Backup, "cannot overwrite source database", "Source and destination are the same")))
+            End Using
+            Assert.NotEqual(live, If(action = BackupRestoreForm.Action.Backup, form.tbBackupPath, form.tbRestoreFile).Text.Replace("\", "/"))
+            form.Dispose()
+        Next
+        Assert.Equal(size, New FileInfo(live).Length)
     End Sub
 
     <Fact>

@@ -149,6 +149,10 @@ Public Class EditableListView
         EditBox.TextAlign = EditableColumns(0).TextAlign()
 
         EditBox.Show()
+        ' Added again once shown, so that it lies over the rows where the list draws them in a
+        ' window of its own (Mono), and the user sees what is typed.
+        Me.Controls.Remove(EditBox)
+        Me.Controls.Add(EditBox)
 
         EditBox.Focus()
         EditedRowIndex = row.Index

@@ -86,12 +86,34 @@ namespace VelvaRex
 						}
 					if(keptTableStyle != null)
 						this.TableStyles.Add(keptTableStyle);
+					// The old rows' selection goes with them (Mono's DataGrid would keep it).
+					ResetSelection();
 					base.DataSource = value;
 				}catch{}
 				AdjustView();
 			}
 		}
 		
+		/// <summary>
+		/// Mono's DataGrid removes the selected rows on Delete even where the view allows no
+		/// deletes, and moves to a cell of a grid without rows on a navigation key; .NET's does
+		/// neither. Such keys are left to the focused control.
+		/// </summary>
+		private bool IsKeyForNoRow(Keys keyData){
+			Keys key = keyData & Keys.KeyCode;
+			return (key == Keys.Delete && !AllowDelete)
+				|| (key >= Keys.PageUp && key <= Keys.Down && (ListManager == null || ListManager.Count == 0));
+		}
+
+		protected override bool ProcessDialogKey(Keys keyData){
+			return !IsKeyForNoRow(keyData) && base.ProcessDialogKey(keyData);
+		}
+
+		protected override bool ProcessKeyPreview(ref Message m){
+			// 0x100 is WM_KEYDOWN, the message that the grid's keys are handled on.
+			return !(m.Msg == 0x100 && IsKeyForNoRow((Keys)(int)m.WParam)) && base.ProcessKeyPreview(ref m);
+		}
+
 		private void AdjustView(){
 			if(DataSource == null)
 				return;

@@ -96,7 +96,8 @@ Public Class BackupRestoreForm
         Me.dlgSave.FileName = Me.DefaultBackupFileName
 
         If Me.dlgSave.ShowDialog = Windows.Forms.DialogResult.OK Then
-            If Me.dlgSave.FileName = Globals.Config("MainDatabaseFile") Then
+            ' Compared with forward slashes turned into backslashes, as MainForm.CopyDatabase does.
+            If Me.dlgSave.FileName.Replace("/", "\") = Globals.Config("MainDatabaseFile").Replace("/", "\") Then
                 MsgBox.Alert("You cannot overwrite source database with backup. Choose another file.", Nothing)
                 ' Clicking the button again reopens the dialog. This repeats until the user picks
                 ' a file other than the live database or cancels.
@@ -162,7 +163,8 @@ Public Class BackupRestoreForm
     ''' </summary>
     Private Sub bnRestoreBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bnRestoreBrowse.Click
         If Me.dlgOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
-            If dlgOpen.FileName = Globals.Config("MainDatabaseFile") Then
+            ' Compared with forward slashes turned into backslashes, as MainForm.CopyDatabase does.
+            If dlgOpen.FileName.Replace("/", "\") = Globals.Config("MainDatabaseFile").Replace("/", "\") Then
                 MsgBox.Alert("Source and destination are the same. Choose another file.", Nothing)
                 Me.bnRestoreBrowse.PerformClick()
             Else

@@ -35,6 +35,7 @@ Public Class CostStatusForm
 
     Private Sub InitInterface()
         lvPayments.ColumnChanging = New EditableListView.ColumnChangeHandler(AddressOf Comments_Changing)
+        lvPayments.EditableColumns = New ColumnHeader() {chComments}
     End Sub
 
 #End Region
@@ -358,8 +359,12 @@ Public Class CostStatusForm
         bnDelete.Enabled = False
     End Sub
 
+    ''' <summary>
+    ''' A comment typed in the list is stored in its payment row, whose index is the item's.
+    ''' </summary>
     Private Sub Comments_Changing(ByVal e As EditableListView.ColumnChangeEventArgs)
-
+        PaymentsTable.Rows(e.EditedRowIndex)("comment") = e.NewValue
+        PaymentsTable.SaveToDatabase(CType(0, DataRowState))
     End Sub
 
 

@@ -63,7 +63,7 @@ Namespace Global.DotNetWidgets
 
         Private Shared Function ItemText(ByVal item As MenuItem) As String
             If item.ShowShortcut AndAlso item.Shortcut <> Shortcut.None Then
-                Return item.Text & vbTab & CType(item.Shortcut, Keys).ToString().Replace(", ", "+")
+                Return item.Text & vbTab & New KeysConverter().ConvertToString(CType(item.Shortcut, Keys))
             End If
             Return item.Text
         End Function
@@ -87,6 +87,8 @@ Namespace Global.DotNetWidgets
 
         Private Sub DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
             Dim item As MenuItem = CType(sender, MenuItem)
+            ' Mono asks for hidden items too; they take no room and draw nothing.
+            If Not item.Visible Then Return
             Dim g As Graphics = e.Graphics
             Dim bounds As Rectangle = e.Bounds
             Dim selected As Boolean = (e.State And DrawItemState.Selected) = DrawItemState.Selected OrElse

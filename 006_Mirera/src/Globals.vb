@@ -25,7 +25,7 @@ Module Globals
 
         ' A fixed en-US culture keeps number, money and date formatting the same whatever the
         ' machine's regional settings.
-        System.Windows.Forms.Application.CurrentCulture = New System.Globalization.CultureInfo("en-US")
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
 
         Config = New ConfigManager(ToAbsolutePath("%Application Folder%Config.dat"))
 

@@ -208,6 +208,9 @@ Public Class PartsForm
 
         'LaborRate combo box prepare 
         Me.RateComboBox = New ComboBox
+        ' A binding context of its own fills the list from its DataSource at once; Mono gives none
+        ' to the combo when the grid takes it in later.
+        Me.RateComboBox.BindingContext = New BindingContext
         ' Loads every labor rate row; the combo lists these rows in table order, which
         ' OnLaborRateChaged relies on when it indexes the table by SelectedIndex.
         Me.LaborRatesTable = Globals.DBHandle.GetDataTable("SELECT * FROM labor_rates", True, False)
@@ -430,7 +433,11 @@ Public Class PartsForm
             categoryId = "CategoryId=" & categoryId
         End If
 
+        ' The grid is bound again around the filter: Mono's DataGrid builds its rows only for a
+        ' new binding.
+        gvParts.DataSource = Nothing
         PartsTable.DefaultView.RowFilter = categoryId
+        gvParts.DataSource = PartsTable
     End Sub
 
     ''' <summary>
@@ -733,8 +740,9 @@ Public Class PartsForm
         Dim ht As DataGrid.HitTestInfo = dg.HitTest(e.X, e.Y)
 
         ' A click on a cell selects the whole row, which is what the IsSelected check in
-        ' btDeletePart_Click looks at.
-        If ht.Type = DataGrid.HitTestType.Cell Then
+        ' btDeletePart_Click looks at. A row that its column has selected already is left as it
+        ' is, since Mono's Select would end the cell's edit and hide its editor.
+        If ht.Type = DataGrid.HitTestType.Cell AndAlso Not dg.IsSelected(ht.Row) Then
             dg.Select(ht.Row)
         End If
     End Sub

@@ -81,9 +81,9 @@ Partial Public Class ProjectStandardForm
             ProjectMarkup = Formats.StringToRoundedMoney(ProjectInfoTable.Rows(0)("markup"), 0, CInt(rounds("ProjectTotal")))
             tbMarkup.Text = Formats.MoneyToString(ProjectMarkup, "$0.00")
 
-            ' The percent is written as text into the up-down control; an unreadable value shows
+            ' The percent is written into the up-down control's Value; an unreadable value shows
             ' as 0.
-            udPercentMarkup.Text = CStr(Formats.StringToInt(ProjectInfoTable.Rows(0)("markup_percent"), 0))
+            udPercentMarkup.Value = Formats.StringToInt(ProjectInfoTable.Rows(0)("markup_percent"), 0)
         End If
     End Sub
 

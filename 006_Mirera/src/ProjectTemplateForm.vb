@@ -161,7 +161,7 @@ Public Class ProjectTemplateForm
         Dim rowsCount As Integer = lvParts.Items.Count
         Dim i As Integer
         Dim checked As Boolean
-        Dim totalSum As Long
+        Dim totalSum As Decimal
         For i = 0 To rowsCount - 1
             checked = lvParts.Items(i).Checked
             If i = rowIndex Then checked = isChecked

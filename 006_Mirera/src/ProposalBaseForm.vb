@@ -838,7 +838,7 @@ Public Class ProposalBaseForm
         Else
             For Each cur_row In Me.CategoriesTable.Rows
                 included = cur_row("included")
-                Me.lbCategories.Items.Add(cur_row("title"), cur_row("included"))
+                Me.lbCategories.Items.Add(cur_row("title"), included)
             Next
         End If
 

@@ -78,11 +78,14 @@ FROM (projects AS p LEFT JOIN alternate_statuses AS s ON p.alternate_status_id =
 WHERE p.ref_project_id = [_parent_id]
 ORDER BY p.title;
 
-CREATE PROCEDURE get_project_categories AS PARAMETERS [_project_id] Long;
+CREATE PROCEDURE get_project_categories AS PARAMETERS [_parent_id] Long;
 SELECT category_title, SUM(install_hours) AS install_hours, SUM(material_cost) AS material_cost,
    SUM(company_unit_cost) AS company_unit_cost, SUM(rough_hours) AS rough_hours, SUM(finish_hours) AS finish_hours,
    SUM(subcont_unit_cost) AS subcont_unit_cost, SUM(total_cost) AS total_cost
 FROM get_project_parts
+WHERE project_id = [_parent_id]
+   OR project_id IN (SELECT id FROM projects WHERE ref_project_id = [_parent_id] AND (is_component = TRUE
+      OR alternate_status_id IN (SELECT id FROM alternate_statuses WHERE title = 'Accepted')))
 GROUP BY category_rank, category_title
 ORDER BY category_rank, category_title;
 
