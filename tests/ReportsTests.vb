@@ -119,9 +119,7 @@ Public Class ReportsTests
     Public Sub CustomCategoryChoicesAreKept()
         OpenCustomer()
         Boilerplate()
-        Navigator.ShowPage(GetType(PreliminaryForm), False)
-        Application.DoEvents()
-        Dim page As PreliminaryForm = CType(Navigator.ActivePage, PreliminaryForm)
+        Dim page As PreliminaryForm = ShowPage(Of PreliminaryForm)()
         Dim categories As CheckedListBox = Control(Of CheckedListBox)(page, "lbCategories")
 
         Control(Of RadioButton)(page, "rbCustom").Checked = True
