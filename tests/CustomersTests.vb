@@ -8,6 +8,9 @@ Public Class CustomersTests
         ShowMain()
         Dim page As CustomersForm = ShowPage(Of CustomersForm)()
 
+        ' Into the phones grid of no customer and out of it to New, as clicks move the focus.
+        Control(Of VelvaRex.GridView)(page, "dgPhones").Focus()
+        Control(Of Button)(page, "bnNew").Focus()
         Click(page, "bnNew")
         Dim id As String = Control(Of GuiComponents.CustomersComboBox)(page, "cbCustomers").SelectedId
         Control(Of TextBox)(page, "tbPFirstName").Text = "Ann"

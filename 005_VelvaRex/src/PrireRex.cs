@@ -114,6 +114,15 @@ namespace VelvaRex
 			return !(m.Msg == 0x100 && IsKeyForNoRow((Keys)(int)m.WParam)) && base.ProcessKeyPreview(ref m);
 		}
 
+		/// <summary>
+		/// Mono's DataGrid ends the edit of its list when the focus leaves it, and throws where
+		/// the grid has no list; .NET's does not. A grid without a list has nothing to end.
+		/// </summary>
+		protected override void OnLeave(EventArgs e){
+			if(ListManager != null)
+				base.OnLeave(e);
+		}
+
 		private void AdjustView(){
 			if(DataSource == null)
 				return;
