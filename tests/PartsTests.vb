@@ -133,6 +133,32 @@ Public Class PartsTests
     End Sub
 
     <Fact>
+    Public Sub ACostIsEditedFromTheKeyboardInItsCell()
+        Dim page As PartsForm = OpenParts()
+        Dim grid As GridView = Control(Of GridView)(page, "gvParts")
+        Dim box As TextBox = CType(grid.TableStyles(0).GridColumnStyles("Cost"), GridViewColumn).TextBox
+
+        ' "$10.00": 5 typed before ".00", the "$" deleted; Right at the end goes on to the next cell.
+        ClickCell(grid, 0, 2)
+        PressKey(box, Keys.End)
+        For Each key As Keys In New Keys() {Keys.Left, Keys.Left, Keys.Left}
+            PressKey(box, key)
+        Next
+        TypeKeys(box, "5")
+        PressKey(box, Keys.Home)
+        PressKey(box, Keys.Delete)
+        Assert.Equal("105.00", box.Text)
+        For Each key As Keys In New Keys() {Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right}
+            PressKey(box, key)
+        Next
+        Assert.Equal(3, grid.CurrentCell.ColumnNumber)
+        ClickCell(grid, 1, 1)
+        Click(page, "bnSaveParts")
+
+        Assert.Equal(105D, CDec(Scalar("SELECT unit_cost FROM parts WHERE title='Stud'")))
+    End Sub
+
+    <Fact>
     Public Sub TheLabourLetterIsPickedInTheGrid()
         Dim page As PartsForm = OpenParts()
         Dim grid As GridView = Control(Of GridView)(page, "gvParts")

@@ -154,9 +154,25 @@ Public Module Window
         Application.DoEvents()
     End Sub
 
-    ' Presses the key in the control, as the keyboard does (WM_KEYDOWN).
+    ' Presses the key in the control, as the keyboard does (WM_KEYDOWN): the control gets the key
+    ' where the key handling of it and its parents leaves it.
     Public Sub PressKey(ByVal target As Control, ByVal key As Keys)
-        target.PreProcessMessage(Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero))
+        Send(target, Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero))
+    End Sub
+
+    ' Types the digits in the control as the keyboard does: each key goes down, then gives its
+    ' character (WM_CHAR).
+    Public Sub TypeKeys(ByVal target As Control, ByVal digits As String)
+        For Each digit As Char In digits
+            PressKey(target, Keys.D0 + AscW(digit) - AscW("0"c))
+            Send(target, Message.Create(target.Handle, &H102, New IntPtr(AscW(digit)), IntPtr.Zero))
+        Next
+    End Sub
+
+    Private Sub Send(ByVal target As Control, ByVal m As Message)
+        If Not target.PreProcessMessage(m) Then
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, New Object() {m})
+        End If
         Application.DoEvents()
     End Sub
 

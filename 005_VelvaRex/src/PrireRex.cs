@@ -105,13 +105,38 @@ namespace VelvaRex
 				|| (key >= Keys.PageUp && key <= Keys.Down && (ListManager == null || ListManager.Count == 0));
 		}
 
+		/// <summary>
+		/// While a cell's edit box has the focus, Mono's DataGrid takes Home, End and the arrow keys
+		/// for moving between cells wherever the caret stands, and where its Select has ended the
+		/// edit (SelectRowOnCellFocus) it opens the box afresh on any other key and swallows the key.
+		/// .NET's leaves Home and End to the box unless its whole text is selected, Left unless the
+		/// caret is at the start of the text, Right unless it is at the end, and all other keys but
+		/// Up, Down, the page keys, Tab, Enter and Escape. Such keys are left to the box.
+		/// </summary>
+		private bool IsKeyForEditBox(Keys keyData){
+			TextBoxBase box = null;
+			foreach(Control control in Controls)
+				if(control.Focused)
+					box = control as TextBoxBase;
+			if(box == null)
+				return false;
+			switch(keyData & Keys.KeyCode){
+				case Keys.Home: case Keys.End: return box.SelectionLength < box.Text.Length;
+				case Keys.Left: return box.SelectionStart + box.SelectionLength > 0;
+				case Keys.Right: return box.SelectionStart + box.SelectionLength < box.Text.Length;
+				case Keys.Up: case Keys.Down: case Keys.PageUp: case Keys.PageDown:
+				case Keys.Tab: case Keys.Enter: case Keys.Escape: return false;
+			}
+			return true;
+		}
+
 		protected override bool ProcessDialogKey(Keys keyData){
-			return !IsKeyForNoRow(keyData) && base.ProcessDialogKey(keyData);
+			return !IsKeyForNoRow(keyData) && !IsKeyForEditBox(keyData) && base.ProcessDialogKey(keyData);
 		}
 
 		protected override bool ProcessKeyPreview(ref Message m){
 			// 0x100 is WM_KEYDOWN, the message that the grid's keys are handled on.
-			return !(m.Msg == 0x100 && IsKeyForNoRow((Keys)(int)m.WParam)) && base.ProcessKeyPreview(ref m);
+			return !(m.Msg == 0x100 && (IsKeyForNoRow((Keys)(int)m.WParam) || IsKeyForEditBox((Keys)(int)m.WParam))) && base.ProcessKeyPreview(ref m);
 		}
 
 		/// <summary>
