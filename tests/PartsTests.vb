@@ -140,17 +140,11 @@ Public Class PartsTests
 
         ' "$10.00": 5 typed before ".00", the "$" deleted; Right at the end goes on to the next cell.
         ClickCell(grid, 0, 2)
-        PressKey(box, Keys.End)
-        For Each key As Keys In New Keys() {Keys.Left, Keys.Left, Keys.Left}
-            PressKey(box, key)
-        Next
+        PressKey(box, Keys.End, Keys.Left, Keys.Left, Keys.Left)
         TypeKeys(box, "5")
-        PressKey(box, Keys.Home)
-        PressKey(box, Keys.Delete)
+        PressKey(box, Keys.Home, Keys.Delete)
         Assert.Equal("105.00", box.Text)
-        For Each key As Keys In New Keys() {Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right}
-            PressKey(box, key)
-        Next
+        PressKey(box, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right)
         Assert.Equal(3, grid.CurrentCell.ColumnNumber)
         ClickCell(grid, 1, 1)
         Click(page, "bnSaveParts")

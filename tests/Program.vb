@@ -154,10 +154,12 @@ Public Module Window
         Application.DoEvents()
     End Sub
 
-    ' Presses the key in the control, as the keyboard does (WM_KEYDOWN): the control gets the key
+    ' Presses the keys in the control, as the keyboard does (WM_KEYDOWN): the control gets each key
     ' where the key handling of it and its parents leaves it.
-    Public Sub PressKey(ByVal target As Control, ByVal key As Keys)
-        Send(target, Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero))
+    Public Sub PressKey(ByVal target As Control, ByVal ParamArray keys() As Keys)
+        For Each key As Keys In keys
+            Send(target, Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero))
+        Next
     End Sub
 
     ' Types the digits in the control as the keyboard does: each key goes down, then gives its
