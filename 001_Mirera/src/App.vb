@@ -80,6 +80,7 @@ Public Class CurrentState
                 Catch ex As Exception
                     _CustomerId = 0
                     _ProjectId = 0
+                    CustomerName = "" : CustomerFullName = ""
                 End Try
             Else : CustomerName = "" : CustomerFullName = ""
             End If
