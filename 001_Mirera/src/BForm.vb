@@ -26,6 +26,7 @@ Public Class BForm
         If Not Globals.IsDesignMode Then
             Me.Font = Skin.GetFont("General", "Font", "", "")
         End If
+        MyBase.OnFontChanged(e)
     End Sub
 
 #Region "Load"
