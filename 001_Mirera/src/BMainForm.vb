@@ -5,7 +5,7 @@ Public Class BMainForm
         MyBase.New()
         AutoScroll = False
         AutoScale = False
-        If Not DesignMode Then
+        If Not Globals.IsDesignMode Then
             SetTitle()
             Me.ForeColor = Skin.GetColor("General", "TextColor", "", "")
             Me.BackColor = Skin.GetColor("General", "BackColor", "", "")
@@ -23,6 +23,7 @@ Public Class BMainForm
         If Not Globals.IsDesignMode Then
             Me.Font = Skin.GetFont("General", "Font", "", "")
         End If
+        MyBase.OnFontChanged(e)
     End Sub
 
     ''' <summary>
