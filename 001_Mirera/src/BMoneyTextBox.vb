@@ -65,6 +65,7 @@ Public Class BMoneyTextBox
     ''' </summary>
     Public Overrides Property Text() As String
         Get
+            If Me.Focused Then Return MyBase.Text.Trim
             Return _Text
         End Get
         Set(ByVal value As String)
