@@ -180,7 +180,7 @@ Public Class CrystalReportStyler
     Dim headerDelta As Single = pointSize - TextCurStyle.Font.SizeInPoints
 
     'Get deafult header styles
-    If headerDelta >= 0 AndAlso Not headerDefinitions Is Nothing AndAlso headerDefinitions.Length > headerDelta Then
+    If headerDelta >= 0 AndAlso Not headerDefinitions Is Nothing AndAlso headerDefinitions.Length > CInt(headerDelta) Then
       Return headerDefinitions(CInt(headerDelta))
     Else
       'for non-header controls
