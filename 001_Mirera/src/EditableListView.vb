@@ -15,8 +15,8 @@ Public Class EditableListView
     ''' </summary>
     Public EditBox As TextBox
     ''' <summary>
-    ''' BeginEdit opens the leftmost column found in this array, while CommitEdit and the box's text
-    ''' alignment use its first entry.
+    ''' BeginEdit opens the leftmost column found in this array and CommitEdit writes to that column,
+    ''' while the box's text alignment uses its first entry.
     ''' </summary>
     Public EditableColumns As ColumnHeader()
     Public Editing As Boolean
@@ -30,6 +30,7 @@ Public Class EditableListView
     ''' Row captured by BeginEdit; CommitEdit writes the new value to this row.
     ''' </summary>
     Private EditedRowIndex As Integer
+    Private EditedColumnIndex As Integer
 
     Public Class ColumnChangeEventArgs
         Inherits EventArgs
@@ -133,6 +134,7 @@ Public Class EditableListView
             If Not Array.IndexOf(EditableColumns, Me.Columns(i)) = -1 Then
                 width = Me.Columns(i).Width - 8
                 boxCont = row.SubItems(i).Text()
+                EditedColumnIndex = i
                 Exit For
             Else
                 x += Me.Columns(i).Width
@@ -176,11 +178,11 @@ Public Class EditableListView
         If Editing Then
             Editing = False
 
-            Dim row As ListViewItem = Me.SelectedItems(0)
+            Dim row As ListViewItem = Me.Items(EditedRowIndex)
             Dim oldValue As String
             Dim newValue As String
-            ' The old value is read from the currently selected row's first editable column.
-            oldValue = row.SubItems(EditableColumns(0).Index).Text
+            ' The old value is read from the edited row's edited column.
+            oldValue = row.SubItems(EditedColumnIndex).Text
             newValue = EditBox.Text
 
             If Not ColumnChanging Is Nothing Then
@@ -195,7 +197,7 @@ Public Class EditableListView
                 newValue = ea.NewValue
             End If
 
-            Me.Items(EditedRowIndex).SubItems(Me.EditableColumns(0).Index).Text = newValue
+            Me.Items(EditedRowIndex).SubItems(EditedColumnIndex).Text = newValue
             EditBox.Hide()
             Me.Focus()
         End If
