@@ -44,7 +44,7 @@ Module Globals
       ' If the queries file is missing, the error is reported, the path is cleared and False is
       ' returned.
       If Not System.IO.File.Exists(Config_XmlQueriesFile) Then
-        CatchError("Path " & ToAbsolutePath(Configuration.ConfigurationSettings.AppSettings("XmlQueriesFile")) & " not found.", True)
+        CatchError("Path " & Config_XmlQueriesFile & " not found.", True)
         Config_XmlQueriesFile = ""
         result = False
       Else
