@@ -29,6 +29,8 @@ Public Class PageControl
         If Not Globals.IsDesignMode Then
             Me.Font = Skin.GetFont("General", "Font", "", "")
         End If
+
+        MyBase.OnFontChanged(e)
     End Sub
 
 #Region "Load"
