@@ -20,6 +20,7 @@ Partial Public Class ProposalBaseForm : Inherits Mirera.PageControl
     ''' </summary>
     Public Sub New(ByVal view As ViewTypes)
         MyBase.New()
+        ViewType = view
 
 
         'This call is required by the Windows Form Designer.
