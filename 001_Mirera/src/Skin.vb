@@ -26,6 +26,7 @@ Public Class Skin
 
     End Sub
     Private Shared Sub FillSchemeObject(ByVal resFile As String)
+        Scheme.Clear()
         Dim reader As New Resources.ResourceReader(resFile)
         On Error Resume Next
         Dim entry As DictionaryEntry
