@@ -72,9 +72,10 @@ Module Module1
     Private Function RecursiveFind(ByVal path As String, ByVal folder As String) As String
 
         ' The name is passed as a search pattern, so wildcards in the setting also match.
-        Dim folders() As String = Directory.GetDirectories(path + "\", folder)
+        Dim folders() As String
 
         Try
+            folders = Directory.GetDirectories(path + "\", folder)
             If folders.Length = 0 Then
                 folders = Directory.GetDirectories(path + "\")
 
