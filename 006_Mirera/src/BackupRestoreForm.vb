@@ -65,12 +65,14 @@ Public Class BackupRestoreForm
         Dim f As New BackupRestoreForm(BackupRestoreForm.Action.Backup)
 
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Public Shared Sub RestoreDb()
         Dim f As New BackupRestoreForm(BackupRestoreForm.Action.Restore)
 
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
 #End Region
@@ -133,7 +135,13 @@ Public Class BackupRestoreForm
             Globals.DBHandle.Disconnect()
 
             ' Copy backup file to db location
-            File.Copy(Me.tbRestoreFile.Text, Globals.Config("MainDatabaseFile"), True)
+            Try
+                File.Copy(Me.tbRestoreFile.Text, Globals.Config("MainDatabaseFile"), True)
+            Catch ex As Exception
+                Globals.DBHandle.Connect()
+                MsgBox.Alert(ex.Message, Nothing)
+                Return
+            End Try
 
             ' Reopens the connection on the freshly copied file before the dialog closes.
             Globals.DBHandle.Connect()
