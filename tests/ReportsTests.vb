@@ -69,6 +69,13 @@ Public Class ReportsTests
         Click(page, "bnSave")
         Tick(intro, 0, 1)
         Assert.Equal("Scope|All work as listed.|False|True", Scalar("SELECT title || '|' || description || '|' || preliminary_include || '|' || formal_include FROM intro_boilerplate_headings").Replace("0", "False").Replace("1", "True"))
+        ' A heading put ahead of Scope, and Scope then moved back up.
+        Control(Of RadioButton)(page, "rbInsertAfter").Checked = True
+        Click(page, "btAdd")
+        intro.Items(0).Selected = True
+        intro.Items(1).Selected = True
+        Click(page, "bnMoveUp")
+        Assert.Equal("Scope 1,New Heading 2", Scalar("SELECT group_concat(title || ' ' || rank) FROM (SELECT title, rank FROM intro_boilerplate_headings ORDER BY rank)"))
 
         Control(Of RadioButton)(page, "rbOutro").Checked = True
         Dim outro As CheckedListView = Control(Of CheckedListView)(page, "lvOutroHeadings")

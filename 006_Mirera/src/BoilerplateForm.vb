@@ -531,8 +531,7 @@ NextItem:
     ''' empty table it returns "1" and updates nothing. With nothing selected, the result is the
     ''' last displayed item's rank + 1. Otherwise the new heading takes the selected heading's rank.
     ''' For example, with ranks 1, 2, 3 and 2 selected, it returns "2" and the stored ranks become
-    ''' 1, 3, 4. Only database rows are shifted; list items and the in-memory table keep their old
-    ''' Rank values.
+    ''' 1, 3, 4. List items and the in-memory table are shifted to match the database rows.
     ''' </summary>
     Private Function GetSaveRank(ByVal viewType As ViewTypes) As String
         'Used to get the proper rank number when adding new heading to specific place
@@ -562,6 +561,7 @@ NextItem:
             DBHandle.Execute("UPDATE " & IntroHeadingsTable.TableName _
                         & " SET rank = rank + 1" _
                         & " WHERE rank >= " & result)
+            ShiftRanks(lvIntroHeadings, IntroHeadingsTable, CLng(result))
 
         Else
             'Handle outroduction
@@ -579,12 +579,24 @@ NextItem:
             DBHandle.Execute("UPDATE " & OutroHeadingsTable.TableName _
                         & " SET rank = rank + 1" _
                         & " WHERE rank >= " & result)
+            ShiftRanks(lvOutroHeadings, OutroHeadingsTable, CLng(result))
 
         End If
 
         Return result
 
     End Function
+
+    Private Sub ShiftRanks(ByVal llist As ListView, ByVal ltable As DBManager.SingleDataTable, ByVal fromRank As Long)
+        'Keeps list items and table rows in step with the shifted stored ranks
+        Dim litem As UniqueListViewItem
+        For Each litem In llist.Items
+            If litem.Rank >= fromRank Then
+                litem.Rank += 1
+                ltable.Rows.Find(litem.Id).Item("rank") = litem.Rank
+            End If
+        Next
+    End Sub
 
 #End Region
 
