@@ -91,7 +91,7 @@ Public Class CheckForUpdatesForm
 
             ' A supplier with no recorded import is always pre-ticked.
             If (tmp.Rows.Count = 0) Or _
-                    (tmp.Rows.Count > 0 AndAlso ds.Rows(i)(2) < tmp.Rows(0)("last_modified")) Then
+                    (tmp.Rows.Count > 0 AndAlso ds.Rows(i)(2) > tmp.Rows(0)("last_modified")) Then
                 tmpLvi.Checked = True
             End If
         Next
