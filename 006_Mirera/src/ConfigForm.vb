@@ -110,7 +110,7 @@ Public Class ConfigForm
 
         ' The extension is added back so the comparison and the saved value use the same
         ' "Name.skin" form as PopulateSkins.
-        If Globals.Config.Item("CurrentSkin") <> cbSkins.SelectedItem.ToString & ".skin" Then
+        If cbSkins.SelectedItem IsNot Nothing AndAlso Globals.Config.Item("CurrentSkin") <> cbSkins.SelectedItem.ToString & ".skin" Then
             MsgBox.Inform("The new skin will be applied next time you run the application", Nothing)
             Globals.Config.Item("CurrentSkin") = cbSkins.SelectedItem.ToString & ".skin"
         End If
