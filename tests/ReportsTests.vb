@@ -189,6 +189,8 @@ Public Class ReportsTests
         Dim page As CostStatusForm = CType(Navigator.ActivePage, CostStatusForm)
         Pick(Control(Of ComboBox)(page, "cbProjects"), "House")
 
+        ' A payment added and left unsaved is dropped by the next Add.
+        Click(page, "bnNew")
         For Each amount As String In New String() {"100", "250.50"}
             Click(page, "bnNew")
             Type(page, "tbDate", "12/18/2026")

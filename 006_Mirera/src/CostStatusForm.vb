@@ -183,6 +183,13 @@ Public Class CostStatusForm
 
     End Sub
 
+    Private Sub DropUnsavedRows()
+        BindingContext(PaymentsTable).CancelCurrentEdit()
+        For Each row As DataRow In PaymentsTable.Select("", "", DataViewRowState.Added)
+            PaymentsTable.Rows.Remove(row)
+        Next
+    End Sub
+
     Private Function ItemFromRow(ByVal row As DataRow) As UniqueListViewItem
         ' The row id is converted to a string implicitly and becomes the item's key.
         Dim rowId As String = row.Item("id")
@@ -232,11 +239,11 @@ Public Class CostStatusForm
     End Sub
 
     Private Sub lvPayments_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Any selection change ends an add or edit. An unsaved new row is not removed from the
-        ' table here, but it never appears in the list until saved.
-        IsAdding = False
-
+        ' Any selection change ends an add or edit. An unsaved new row is removed from the
+        ' table here, so it never appears in the list.
         BindingContext(PaymentsTable).CancelCurrentEdit()
+        If IsAdding Then DropUnsavedRows()
+        IsAdding = False
 
         ' All three boxes are always bound and unbound together, so tbDate's binding count
         ' stands for all of them.
@@ -267,6 +274,7 @@ Public Class CostStatusForm
 
         If cbProjects.SelectedId > "" Then
             bnSave.SuspendWatch()
+            If IsAdding Then DropUnsavedRows()
 
             Dim newRow As DataRow = PaymentsTable.NewRow
             newRow("date_entered") = Date.Today
