@@ -213,7 +213,7 @@ Public Class CrystalReportStyler
         Dim newSize As Single = curObjectStyle.Font.SizeInPoints + delta
         Dim deltaIndex As Single = newSize - TextCurStyle.Font.SizeInPoints
         If deltaIndex >= 0 AndAlso Not headerDefinitions Is Nothing Then
-            If headerDefinitions.Length > deltaIndex Then Return headerDefinitions(deltaIndex)
+            If headerDefinitions.Length > CInt(deltaIndex) Then Return headerDefinitions(deltaIndex)
         End If
         Dim measured As New Font(TextCurStyle.Font.FontFamily, newSize, curObjectStyle.Font.Style, GraphicsUnit.Point)
         Return New TextAppearance(measured, TextCurStyle.Color)
