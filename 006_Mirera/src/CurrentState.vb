@@ -34,6 +34,9 @@ Public Class CurrentState
                 Catch ex As Exception
                     _CustomerId = 0
                     _ProjectId = 0
+                    CustomerName = ""
+                    CustomerFullName = ""
+                    _ProjectName = ""
                 End Try
             Else
                 CustomerName = ""
@@ -78,6 +81,9 @@ Public Class CurrentState
                 Catch ex As Exception
                     _CustomerId = 0
                     _ProjectId = 0
+                    CustomerName = ""
+                    CustomerFullName = ""
+                    _ProjectName = ""
                 End Try
             Else
                 ProjectName = ""
