@@ -432,8 +432,8 @@ Partial Public Class CustomersForm
                 PopulateProjects(cbCustomers.SelectedId)
 
                 ' After the reload, an empty project selection means none are left to show, and
-                ' the current project is unloaded too.
-                If cbProjects.SelectedId = "" Then
+                ' the current project is unloaded too when it belongs to this customer.
+                If cbProjects.SelectedId = "" AndAlso CLng(cbCustomers.SelectedId) = CurrentState.CustomerId Then
                     CurrentState.UnloadProject()
                 End If
 
