@@ -86,7 +86,7 @@ Public Class DBAction
     Public Shared Function DuplicatePart(ByVal partId As String) As Long
 
         '' all fields except id
-        Dim fields As String = "category_id, rank, title, preliminary, formal, subcontractor," & _
+        Dim fields As String = "include_image, category_id, rank, title, preliminary, formal, subcontractor," & _
             " type_id, is_subcontr_amount, unit_cost, labor_rate_letter, hourly_multiplier," & _
             " material_multiplier, rough_hours, finish_hours, last_updated, image_path, image_caption"
 
