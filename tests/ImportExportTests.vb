@@ -34,7 +34,8 @@ Public Class ImportExportTests
         IO.File.WriteAllLines(file, New String() {Header, _
             "ST-2,SUP-STUD,Framing,Stud 2x4,C,unit,12.5,0,A,2,1.5,,,,,,", _
             "DK-1,,Decking,Deck board,C,sq foot,3,0,B,0.25,1,,,Boards.,,,", _
-            "PM-9,SUP-PM,Framing,City permit,S,dollar,0,150,,,,,,,,,"})
+            "PM-9,SUP-PM,Framing,City permit,S,dollar,0,150,,,,,,,,,", _
+            "SD-1,, Siding,Siding panel,C,unit,5,0,A,1,1,,,,,,"})
 
         Dim seen As List(Of String) = Import(file, DialogResult.Yes)
 
@@ -43,6 +44,7 @@ Public Class ImportExportTests
         Assert.Equal("2|3|Decking", Scalar("SELECT p.type_id || '|' || p.unit_cost || '|' || c.title FROM parts p INNER JOIN part_categories c ON c.id=p.category_id WHERE p.title='Deck board'"))
         Assert.StartsWith("AUTO", Scalar("SELECT supplier_code FROM parts WHERE title='Deck board'"))
         Assert.Equal("5|150|-1", Scalar("SELECT type_id || '|' || unit_cost || '|' || is_subcontr_amount FROM parts WHERE title='City permit'"))
+        Assert.Equal("Siding", Scalar("SELECT c.title FROM parts p INNER JOIN part_categories c ON c.id=p.category_id WHERE p.title='Siding panel'"))
         Assert.NotEmpty(Directory.GetFiles(Path.Combine(Folder, "Database"), "*UpdateAutoBackup.mdb"))
     End Sub
 

@@ -617,7 +617,7 @@ Public Class ImportWizardForm
         If rows.Length = 0 Then
             'Add new one:
             newCategoryDataRow = categoriesTable.NewRow
-            newCategoryDataRow("title") = categoryTitle
+            newCategoryDataRow("title") = categoryTitle.Trim
             newCategoryDataRow("rank") = categoryRank
             If proposalText.Length = 0 Then
                 newCategoryDataRow("proposal_text") = categoryTitle
