@@ -248,7 +248,7 @@ Private Function AddPartsCategory(ByVal categoriesTable As DBManager.SingleDataT
 	If rows.Length = 0 Then
 		Dim row As DataRow
 		row = categoriesTable.NewRow
-		row("title") = categoryTitle
+		row("title") = categoryTitle.Trim
 		row("rank") = categoryRank
 		categoriesTable.Rows.Add(row)
 		categoriesTable.SaveToDatabase(0)
@@ -456,6 +456,8 @@ End Sub
 				End If
 
 
+			Else
+				Continue For
 			End If
 
 			Dim nfi As NumberFormatInfo = New NumberFormatInfo()
