@@ -91,7 +91,7 @@ Partial Public Class MainForm
         If Config("DBBackupOption") = ConfigForm.DBBackupOptions.ProgramStarted.ToString Then
 
             CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb")
-            key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
+            If Not CopyFailed Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
 
         ElseIf Config("DBBackupOption") = ConfigForm.DBBackupOptions.OncePerWeek.ToString Then
 
@@ -100,20 +100,24 @@ Partial Public Class MainForm
             If strLastBackupDate = "" Or Convert.ToDateTime(strLastBackupDate).AddDays(7) < Date.Now Then
 
                 CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb")
-                key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
+                If Not CopyFailed Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
             End If
         ElseIf Config("DBBackupOption") = ConfigForm.DBBackupOptions.OncePerMonth.ToString Then
 
             If strLastBackupDate = "" Or Convert.ToDateTime(strLastBackupDate).AddMonths(1) < Date.Now Then
 
                 CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb")
-                key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
+                If Not CopyFailed Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
             End If
         End If
+        key.Close()
 
     End Sub
 
+    Private Shared CopyFailed As Boolean
+
     Public Shared Sub CopyDatabase(ByVal dir As String, ByVal file As String)
+        CopyFailed = False
         If Not System.IO.Directory.Exists(dir) Then Exit Sub
         ' A folder ending in neither slash gets a backslash, so "C:\Backups" becomes
         ' "C:\Backups\".
@@ -124,10 +128,12 @@ Partial Public Class MainForm
         ' database is never copied onto itself.
         If Config("MainDatabaseFile").Replace("/", "\") <> (dir + file).Replace("/", "\") Then
             Try
-                ' The copy overwrites an older backup of the same name; any error is caught and
-                ' the method returns normally.
+                ' The copy overwrites an older backup of the same name; any error is caught,
+                ' reported to the user, and the method returns normally.
                 System.IO.File.Copy(CStr(Config("MainDatabaseFile")), dir + file, True)
             Catch ex As Exception
+                CopyFailed = True
+                MsgBox.Alert(ex.Message, Nothing)
 
             End Try
         End If
@@ -177,7 +183,7 @@ Partial Public Class MainForm
 #End Region
 
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ContentArea.Focus()
+        If ContentArea IsNot Nothing Then ContentArea.Focus()
         If WindowState <> FormWindowState.Maximized Then WindowState = FormWindowState.Maximized
         If Not HeadPiece.[This] Is Nothing Then
             If Not HeadPiece.This.IsDisposed Then
@@ -220,12 +226,12 @@ Partial Public Class MainForm
 
         Dim i As Integer, t As Type
         Dim p As PageControl = Navigator.ActivePage
-        t = p.Id
+        If p IsNot Nothing Then t = p.Id
         ' Open pages are told about the close before the page to restore is worked out.
         Navigator.SyncAll(Navigator.SyncMessage.Close)
         ' Two passes let a result of the first pass be mapped again: a PersistAs of ComponentForm
         ' becomes ComponentForm on pass one and ProjectStandardForm on pass two.
-        While i < 2
+        While p IsNot Nothing AndAlso i < 2
             If t Is GetType(TimeCardTotalsForm) Or t Is GetType(AlternateForm) Or t Is GetType(ComponentForm) Then
                 t = GetType(ProjectStandardForm)
             ElseIf Not p.PersistAs Is Nothing Then
@@ -241,7 +247,7 @@ Partial Public Class MainForm
         End While
         ' A detail page is replaced by its parent list or standard page, so the next start reopens
         ' a page that needs no selected item.
-        Config("LastPage") = t
+        If p IsNot Nothing Then Config("LastPage") = t
         Config.Save()
     End Sub
 
