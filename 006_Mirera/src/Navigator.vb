@@ -88,6 +88,7 @@ Public Class Navigator
         Dim gr As Graphics = Graphics.FromHwnd(MainForm.This.Handle)
 
         IniDX = gr.MeasureString(SampleText, SampleFont).Width
+        gr.Dispose()
         IniDY = SampleFont.Height
 
         UseHideOnClose = True
@@ -303,6 +304,7 @@ Public Class Navigator
 
         Dim gr As Graphics = Graphics.FromHwnd(MainForm.This.Handle)
         Dim deltaX As Single = gr.MeasureString(SampleText, ctrl.Font).Width / IniDX
+        gr.Dispose()
         Dim deltaY As Single = ctrl.Font.Height / IniDY
 
         ' Arial at 9 points or less gets 0.08 added to the horizontal factor, so even a
