@@ -241,7 +241,7 @@ Partial Class PartCategoriesForm
         Me.DataGridTextBoxColumn1.FormatInfo = Nothing
         Me.DataGridTextBoxColumn1.HeaderText = "Displayed on Proposals"
         Me.DataGridTextBoxColumn1.MappingName = "proposal_text"
-        Me.DataGridTextBoxColumn3.NullText = ""
+        Me.DataGridTextBoxColumn1.NullText = ""
         Me.DataGridTextBoxColumn1.Width = 218
         '
         'PartCategoriesForm
