@@ -73,10 +73,15 @@ Public Class PartsTests
         categories.SelectedIndex = categories.FindStringExact("Framing")
         Type(editor, "tbDesc", "Joist")
         Control(Of RadioButton)(editor, "rbLin").Checked = True
+        Type(editor, "tbPartCode", "J-1")
+        ' A part code does not let a part without its costs through.
+        Using dialogs As New Dialogs()
+            Click(editor, "bnSave")
+            Assert.Equal("Enter Unit Cost", dialogs.Seen(0))
+        End Using
         Type(editor, "tbUnitCost", "4")
         Type(editor, "tbHourlyMult", "0.5")
         Type(editor, "tbMaterialMult", "1.1")
-        Type(editor, "tbPartCode", "J-1")
         Click(editor, "bnSave")
 
         Assert.Equal("3|4|0.5|1.1|J-1", Scalar("SELECT type_id || '|' || unit_cost || '|' || hourly_multiplier || '|' || material_multiplier || '|' || part_code FROM parts WHERE title='Joist'"))

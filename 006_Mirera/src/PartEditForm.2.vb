@@ -124,8 +124,9 @@ Partial Public Class PartEditForm
                     Return False
                 End If
             End If
+        End If
         'verify current field values
-        ElseIf rbCompanyCost.Checked Then
+        If rbCompanyCost.Checked Then
             If rbUnits.Checked Or rbSq.Checked Or rbLin.Checked Or rbCu.Checked Then
                 If tbUnitCost.Text = "" Then
                     MsgBox.Alert("Enter Unit Cost", Nothing)
@@ -159,9 +160,8 @@ Partial Public Class PartEditForm
                 End If
             End If
 
-            ' For sub-contract pricing the material multiplier is required whatever measure is
-            ' chosen.
-            If tbMaterialMult.Text = "" Then
+            ' For sub-contract pricing by measure the material multiplier is required.
+            If (rbUnits.Checked Or rbSq.Checked Or rbLin.Checked Or rbCu.Checked) AndAlso tbMaterialMult.Text = "" Then
                 MsgBox.Alert("Enter Material Multiplier", Nothing)
                 tbMaterialMult.Focus()
                 Return False
@@ -316,7 +316,7 @@ Partial Public Class PartEditForm
         Values.MaterialCost = IIf(Values.SubcontAmountInd Or Values.TypeId = 6, 0D, IIf(Values.TypeId = 5, Values.UnitCost, MaterialMult * Values.UnitCost))
         ' Sub-contract cost stays 0 unless the sub-contract option is on; then it follows the same
         ' measure-based pattern as material cost.
-        Values.SubcontUnitCost = IIf(Not Values.SubcontAmountInd, 0, IIf(Values.TypeId = 6, Values.LaborCost, IIf(Values.TypeId = 5, 1, MaterialMult * Values.UnitCost)))
+        Values.SubcontUnitCost = IIf(Not Values.SubcontAmountInd, 0, IIf(Values.TypeId = 6, Values.UnitCost, IIf(Values.TypeId = 5, 1, MaterialMult * Values.UnitCost)))
         Values.TotalCost = Values.MaterialCost + Values.LaborCost + Values.SubcontUnitCost
         Return Values
     End Function
