@@ -44,11 +44,11 @@ Partial Public Class PreferencesForm
         lvRates.ColumnChanging = AddressOf LabotRate_Changing
     End Sub
     Public Sub LabotRate_Changing(ByVal e As EditableListView.ColumnChangeEventArgs)
-        ' Any result of -1 or below cancels the edit, which refuses negative entries and text that
-        ' does not convert. A result above -1 is rewritten with "$0.00", matching the format
+        ' Any result below zero cancels the edit, which refuses negative entries and text that
+        ' does not convert. A result of zero or more is rewritten with "$0.00", matching the format
         ' PopulateRates used.
         Dim val As Decimal = Formats.StringToMoney(e.NewValue, -1)
-        If val > -1 Then
+        If val >= 0 Then
             e.NewValue = Formats.MoneyToString(val, "$0.00")
         Else
             e.Cancel = True
