@@ -134,6 +134,7 @@ Partial Public Class PriceWizardStartUp
         End If
 
         tbURL10.Text = CommonAppDataRegistry.GetValue("PriceUpdateURI10")
+        CommonAppDataRegistry.Close()
         If tbURL10.Text.Length = 0 And Not AppSettings("PriceUpdateURI10") Is Nothing Then
             tbURL10.Text = AppSettings("PriceUpdateURI10").ToString
         End If
@@ -270,6 +271,7 @@ Partial Public Class PriceWizardStartUp
         ' example, saving row 2 empty while "PriceUpdateURI2" is configured shows the configured
         ' address again.
         CommonAppDataRegistry.SetValue("PriceUpdateURI" & lastPath, tb.Text)
+        CommonAppDataRegistry.Close()
         ' Unlike PopulateURLs, saving also disables the Update button when the row is empty.
         If tb.Text.Length > 0 Then
             bn.Enabled = True
