@@ -89,13 +89,13 @@ Public Class PrintingForm
             CreateTimeCardTotalsDataSet()
         End If
 
-        ' Boilerplate is read again so that grouping can happen for any caller whenever the
-        ' boilerplate page exists. Grouping runs after the data set is built because it rewrites
+        ' Boilerplate is read again so that grouping can happen for any caller whose data set has a
+        ' Projects table whenever the boilerplate page exists. Grouping runs after the data set is built because it rewrites
         ' the Projects, Categories, Parts, Payment, Payments and Alternates tables that were
         ' already filled.
         Boilerplate = Navigator.GetPage(GetType(BoilerplateForm))
         If Not Boilerplate Is Nothing Then
-            If Boilerplate.ProjectsGrouped Then GroupProjects()
+            If Boilerplate.ProjectsGrouped AndAlso ReportDataSet.Tables.Contains("Projects") Then GroupProjects()
         End If
 
         ' DataGrid1 is hidden in the designer, but it is bound to the same tables the report uses.
@@ -313,6 +313,7 @@ Public Class PrintingForm
                 ' SetImageToColumn uses only the column's data type and ordinal, so the first
                 ' table's Image column serves rows of both tables.
                 SetImageToColumn(firstImagesTable.Columns("Image"), row, image)
+                image.Dispose()
                 row("lnk") = CInt(Math.Floor(count / 2))
 
                 If count Mod 2 = 0 Then
@@ -742,7 +743,7 @@ Public Class PrintingForm
         If ReportDataSet.Tables.Contains("Payments") Then
             payments = ReportDataSet.Tables("Payments").NewRow
             For Each childProjectRow In ReportDataSet.Tables("Payments").Rows
-                childProjectRow("ProjectId") = ReportDataSet.Tables("Projects").Rows(0)("Id")
+                childProjectRow("ProjectId") = mainProjectRow("Id")
             Next
         End If
 
