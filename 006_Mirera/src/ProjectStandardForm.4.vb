@@ -106,7 +106,9 @@ Partial Public Class ProjectStandardForm
                     Case 3
                         Dim form As ProjectStandardForm
                         form = Navigator.GetPage(GetType(ProjectStandardForm))
-                        form.CurrentMarkupPercent = Formats.StringToInt((CurrentTotal * CurrentMarkupPercent + form.CurrentTotal * form.CurrentMarkupPercent) / (CurrentTotal + form.CurrentTotal), 0)
+                        If CurrentTotal + form.CurrentTotal <> 0 Then
+                            form.CurrentMarkupPercent = Formats.StringToInt((CurrentTotal * CurrentMarkupPercent + form.CurrentTotal * form.CurrentMarkupPercent) / (CurrentTotal + form.CurrentTotal), 0)
+                        End If
                 End Select
             End If
             ' Components carry no status or markup, so these fields are nulled whatever they held.
