@@ -28,6 +28,7 @@ Public Class Skin
 
     Private Shared Sub FillSchemeObject(ByVal resFile As String)
         Dim Rd As ResourceReader = New ResourceReader(resFile)
+        Scheme.Clear()
 
         Dim de As DictionaryEntry
         Dim key, key1, key2, key3, key4 As String
