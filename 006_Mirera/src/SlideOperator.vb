@@ -37,6 +37,7 @@ Public Class SlideOperator
         '--------------------
         Me.New()
         Time.Interval = speed
+        Interval = speed
         Control = ctrl
         SlideTop = topTo
         SlideLeft = leftTo
@@ -86,6 +87,7 @@ Public Class SlideOperator
         _StepTop = StepTop
         _StepLeft = StepLeft
         _Interval = Interval
+        _OnArrive = OnArrive
 
         PerformSliding()
 
