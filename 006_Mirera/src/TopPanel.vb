@@ -39,7 +39,7 @@ Public Class TopPanel : Inherits Panel
             nActivate = Me.ibTemplates
         ElseIf fr Is GetType(PreferencesForm) Then
             nActivate = Me.ibOptions
-        ElseIf fr Is GetType(CheckForUpdatesForm) Then
+        ElseIf (fr Is GetType(CheckForUpdatesForm)) Or (fr Is GetType(PriceWizardStartUp)) Then
             nActivate = Me.ibUpdatePrice
         End If
 
@@ -62,6 +62,7 @@ Public Class TopPanel : Inherits Panel
             Return False
         Else
             nActivate.Push()
+            Return True
         End If
 
     End Function
