@@ -125,14 +125,14 @@ Public Class MAPIVB32
     ''' Basic name (for example MAPISendMail) can differ from the exported name (BMAPISendMail).
     ''' Declare statements are implicitly Shared.
     ''' </summary>
-    Public Declare Function MAPILogon Lib "MAPI32.DLL" (ByVal UIParam As Integer, ByVal User As String, ByVal Password As String, ByVal Flags As Integer, ByVal Reserved As Integer, ByVal Session As Integer) As Integer
+    Public Declare Function MAPILogon Lib "MAPI32.DLL" (ByVal UIParam As Integer, ByVal User As String, ByVal Password As String, ByVal Flags As Integer, ByVal Reserved As Integer, ByRef Session As Integer) As Integer
     Public Declare Function MAPILogoff Lib "MAPI32.DLL" (ByVal Session As Integer, ByVal UIParam As Integer, ByVal Flags As Integer, ByVal Reserved As Integer) As Integer
     ''' <summary>
     ''' MAPIReadMail uses this call and the next as a pair. BMAPIReadMail yields the lMsg handle and
     ''' the recipient and file counts. BMAPIGetReadMail is then called with the same lMsg and arrays
     ''' sized from those counts.
     ''' </summary>
-    Public Declare Function BMAPIReadMail Lib "MAPI32.DLL" Alias "BMAPIReadMail" (ByVal lMsg As Integer, ByVal nRecipients As Integer, ByVal nFiles As Integer, ByVal Session As Integer, ByVal UIParam As Integer, ByVal MessageID As String, ByVal Flag As Integer, ByVal Reserved As Integer) As Integer
+    Public Declare Function BMAPIReadMail Lib "MAPI32.DLL" Alias "BMAPIReadMail" (ByRef lMsg As Integer, ByRef nRecipients As Integer, ByRef nFiles As Integer, ByVal Session As Integer, ByVal UIParam As Integer, ByVal MessageID As String, ByVal Flag As Integer, ByVal Reserved As Integer) As Integer
     Public Declare Function BMAPIGetReadMail Lib "MAPI32.DLL" Alias "BMAPIGetReadMail" (ByVal lMsg As Integer, ByVal Message As MAPIMessage, ByVal Recip() As MapiRecip, ByVal File() As MapiFile, ByVal Originator As MapiRecip) As Integer
     Public Declare Function MAPIFindNext Lib "MAPI32.DLL" Alias "BMAPIFindNext" (ByVal Session As Integer, ByVal UIParam As Integer, ByVal MsgType As String, ByVal SeedMsgID As String, ByVal Flag As Integer, ByVal Reserved As Integer, ByVal MsgID As String) As Integer
     Public Declare Function MAPISendDocuments Lib "MAPI32.DLL" (ByVal UIParam As Integer, ByVal DelimStr As String, ByVal FilePaths As String, ByVal FileNames As String, ByVal Reserved As Integer) As Integer
@@ -143,16 +143,16 @@ Public Class MAPIVB32
     ''' MAPIAddress uses this call and the next as a pair in the same way. The lInfo handle from
     ''' BMAPIAddress is passed on to BMAPIGetAddress together with the returned count.
     ''' </summary>
-    Public Declare Function BMAPIAddress Lib "MAPI32.DLL" Alias "BMAPIAddress" (ByVal lInfo As Integer, ByVal Session As Integer, ByVal UIParam As Integer, ByVal Caption As String, ByVal nEditFields As Integer, ByVal Label As String, ByVal nRecipients As Integer, ByVal Recip() As MapiRecip, ByVal Flags As Integer, ByVal Reserved As Integer) As Integer
+    Public Declare Function BMAPIAddress Lib "MAPI32.DLL" Alias "BMAPIAddress" (ByRef lInfo As Integer, ByVal Session As Integer, ByVal UIParam As Integer, ByVal Caption As String, ByVal nEditFields As Integer, ByVal Label As String, ByRef nRecipients As Integer, ByVal Recip() As MapiRecip, ByVal Flags As Integer, ByVal Reserved As Integer) As Integer
     Public Declare Function BMAPIGetAddress Lib "MAPI32.DLL" Alias "BMAPIGetAddress" (ByVal lInfo As Integer, ByVal nRecipients As Integer, ByVal Recipients() As MapiRecip) As Integer
     Public Declare Function MAPIDetails Lib "MAPI32.DLL" Alias "BMAPIDetails" (ByVal Session As Integer, ByVal UIParam As Integer, ByVal Recipient As MapiRecip, ByVal Flags As Integer, ByVal Reserved As Integer) As Integer
-    Public Declare Function MAPIResolveName Lib "MAPI32.DLL" Alias "BMAPIResolveName" (ByVal Session As Integer, ByVal UIParam As Integer, ByVal UserName As String, ByVal Flags As Integer, ByVal Reserved As Integer, ByVal Recipient As MapiRecip) As Integer
+    Public Declare Function MAPIResolveName Lib "MAPI32.DLL" Alias "BMAPIResolveName" (ByVal Session As Integer, ByVal UIParam As Integer, ByVal UserName As String, ByVal Flags As Integer, ByVal Reserved As Integer, ByRef Recipient As MapiRecip) As Integer
 
     ''' <summary>
     ''' Assigns every field of MfIn to MfOut, one by one. It always returns 1, and callers store
     ''' that in copyRc without testing it.
     ''' </summary>
-    Public Shared Function CopyFiles(ByVal MfIn As MapiFile, ByVal MfOut As MapiFile) As Integer
+    Public Shared Function CopyFiles(ByVal MfIn As MapiFile, ByRef MfOut As MapiFile) As Integer
         MfOut.FileName = MfIn.FileName
         MfOut.PathName = MfIn.PathName
         MfOut.Reserved = MfIn.Reserved
@@ -165,7 +165,7 @@ Public Class MAPIVB32
     ''' <summary>
     ''' Assigns every field of MrIn to MrOut, one by one, and always returns 1.
     ''' </summary>
-    Public Shared Function CopyRecipient(ByVal MrIn As MapiRecip, ByVal MrOut As MapiRecip) As Integer
+    Public Shared Function CopyRecipient(ByVal MrIn As MapiRecip, ByRef MrOut As MapiRecip) As Integer
         MrOut.Name = MrIn.Name
         MrOut.Address = MrIn.Address
         MrOut.EIDSize = MrIn.EIDSize
@@ -181,7 +181,7 @@ Public Class MAPIVB32
     ''' BMAPIGetAddress and copies them back into a resized Recips. The return value is the rc of
     ''' the last native call made.
     ''' </summary>
-    Public Shared Function MAPIAddress(ByVal Session As Integer, ByVal UIParam As Integer, ByVal Caption As String, ByVal nEditFields As Integer, ByVal Label As String, ByVal nRecipients As Integer, ByVal Recips() As MapiRecip, ByVal Flags As Integer, ByVal Reserved As Integer) As Integer
+    Public Shared Function MAPIAddress(ByVal Session As Integer, ByVal UIParam As Integer, ByVal Caption As String, ByVal nEditFields As Integer, ByVal Label As String, ByRef nRecipients As Integer, ByRef Recips() As MapiRecip, ByVal Flags As Integer, ByVal Reserved As Integer) As Integer
         Dim i, lInfo As Integer
         Dim copyRc As Integer
         Dim rc As Integer
@@ -218,7 +218,7 @@ Public Class MAPIVB32
     ''' the returned recipients and files element by element into RecipsOut and FilesOut. The
     ''' UIParam argument is not forwarded; 0 is passed in its place.
     ''' </summary>
-    Public Shared Function MAPIReadMail(ByVal Session As Integer, ByVal UIParam As Integer, ByVal MessageID As String, ByVal Flags As Integer, ByVal Reserved As Integer, ByVal Message As MAPIMessage, ByVal Orig As MapiRecip, ByVal RecipsOut() As MapiRecip, ByVal FilesOut() As MapiFile) As Integer
+    Public Shared Function MAPIReadMail(ByVal Session As Integer, ByVal UIParam As Integer, ByVal MessageID As String, ByVal Flags As Integer, ByVal Reserved As Integer, ByRef Message As MAPIMessage, ByRef Orig As MapiRecip, ByRef RecipsOut() As MapiRecip, ByRef FilesOut() As MapiFile) As Integer
 
         Dim i, lMsg, nRecipients, nFiles As Integer
         Dim copyRc As Integer
@@ -249,8 +249,8 @@ Public Class MAPIVB32
     End Function
     ''' <summary>
     ''' Sends a plain text note with no attachments to one address. It logs on, fills a
-    ''' one-recipient message, resolves the address, sends and logs off. A failed logon or resolve
-    ''' returns False at once, without reaching the logoff step.
+    ''' one-recipient message, resolves the address, sends and logs off. A failed logon returns
+    ''' False at once; a failed resolve logs off and returns False.
     ''' </summary>
     Public Shared Function SendMail(ByVal Address As String, ByVal subject As String, ByVal text As String) As Boolean
         Dim rc As Integer
@@ -282,11 +282,11 @@ Public Class MAPIVB32
         MessageRecepient(i).RecipClass = MAPI_TO
         MessageRecepient(i).Reserved = 0
         rc = MAPIResolveName(Session, 0, MessageRecepient(0).Name, 0, 0, MessageRecepient(0))
-        If rc <> SUCCESS_SUCCESS Then Return False
+        If rc <> SUCCESS_SUCCESS Then MAPILogoff(Session, 0, 0, 0) : Return False
 
         ' Flags 0 leave MAPI_DIALOG (8) unset, so no send dialog is requested. CopyOut is a
         ' one-element file array whose contents go unused, since FileCount is 0.
-        rc = MAPISendMail(0, 0, Msg, MessageRecepient, CopyOut, 0, 0)
+        rc = MAPISendMail(Session, 0, Msg, MessageRecepient, CopyOut, 0, 0)
         ' The result is assigned to the function name instead of returned, so the logoff below
         ' still runs. The value set here stands unless logoff fails, in which case False is
         ' returned.
