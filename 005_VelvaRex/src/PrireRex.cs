@@ -153,11 +153,19 @@ namespace VelvaRex
 				return;
 			// The bound list must be a DataView, as it is for a DataTable or DataView source; for
 			// any other list this cast throws.
+			if(this.BindingContext == null)
+				return;
 			CurrencyManager cm = (CurrencyManager)this.BindingContext[DataSource, base.DataMember];
 			DataView dv = (DataView)cm.List;
 				dv.AllowEdit = this.AllowEdit;
 				dv.AllowNew =this.AllowAdd;
 				dv.AllowDelete = this.AllowDelete;
+		}
+
+		protected override void OnBindingContextChanged(EventArgs e)
+		{
+			base.OnBindingContextChanged(e);
+			AdjustView();
 		}
 		
 		// change the width of columns to adjust them to loaded windows form form's FontWidth and FontHeght
@@ -261,7 +269,8 @@ namespace VelvaRex
 				return true;
 			}
 			else {
-				base.Commit (source, rowNum);
+				if(!base.Commit (source, rowNum))
+					return false;
 				valueChanged = false;
 				return true;
 			}
@@ -321,8 +330,7 @@ namespace VelvaRex
 			if(behindValue is decimal || behindValue is double)
 				if(TextBox.Text == "")
 					TextBox.Text = "0";
-			base.Commit (source, rowNum);
-			return true;
+			return base.Commit (source, rowNum);
 		}
 	}
 
@@ -454,7 +462,7 @@ namespace VelvaRex
 				else
 					newVal = ComboBox.SelectedItem.ToString();
 				if(GetColumnValueAtRow(source, rowNum).ToString() != newVal)
-					SetColumnValueAtRow(curSource,curSource.Position,newVal);
+					SetColumnValueAtRow(curSource,rowNum,newVal);
 			}
 			if(ComboBox != null)
 				ComboBox.Hide();
