@@ -10,7 +10,7 @@ Public Class BTextBox
     ''' <summary>
     ''' Runs on every BackColorChanged event of the box and does nothing.
     ''' </summary>
-    Sub _onBackZ(ByVal s As Object, ByVal e As EventArgs) Handles MyBase.BackColorChanged
+    Sub BTextBox_BackColorChanged(ByVal s As Object, ByVal e As EventArgs) Handles MyBase.BackColorChanged
 
     End Sub
 

@@ -301,7 +301,7 @@ Public Class ImportWizardForm
         partItems = Array.CreateInstance(GetType(ListViewItem), lvParts.CheckedItems.Count)
         lvParts.CheckedItems.CopyTo(partItems, 0)
 
-        Dim skidder As New ArrayList()
+        Dim columnIndices As New ArrayList()
 
         Dim sql As String
         Dim rows As Array
@@ -351,9 +351,9 @@ Public Class ImportWizardForm
         If rbCategoriesAlphabetically.Checked Then
             ' The comparer is given sub-item columns 2 (category) and 18 (category rank) with
             ' alphabetic comparison.
-            skidder.Add(2)
-            skidder.Add(18)
-            listViewItemComparer = New Comparison.ListViewComparer(skidder, Comparison.ComparisonMethod.Alpha)
+            columnIndices.Add(2)
+            columnIndices.Add(18)
+            listViewItemComparer = New Comparison.ListViewComparer(columnIndices, Comparison.ComparisonMethod.Alpha)
             Array.Sort(partItems, listViewItemComparer)
 
             For i = 0 To partItems.Length - 1
@@ -365,10 +365,10 @@ Public Class ImportWizardForm
         End If
 
         If rbPartsAlphabetically.Checked Then
-            skidder.Clear()
-            skidder.Add(3)
+            columnIndices.Clear()
+            columnIndices.Add(3)
             If listViewItemComparer Is Nothing Then _
-                listViewItemComparer = New Comparison.ListViewComparer(skidder, Comparison.ComparisonMethod.Alpha)
+                listViewItemComparer = New Comparison.ListViewComparer(columnIndices, Comparison.ComparisonMethod.Alpha)
             Array.Sort(partItems, listViewItemComparer)
 
             For i = 0 To partItems.Length - 1

@@ -196,13 +196,13 @@ Public Class PartCategoriesForm
 
         ' CurrentRowIndex is -1 when no row is current.
         If dgCategories.CurrentRowIndex > -1 Then
-            Dim Ratrow As DataRow = DirectCast(dgCategories.BindingContext(CatTable).Current(), DataRowView).Row
-            If MsgBox.Ask("Are you sure you want to delete " & Ratrow("title").ToString() & "?" & vbCrLf & _
+            Dim CatRow As DataRow = DirectCast(dgCategories.BindingContext(CatTable).Current(), DataRowView).Row
+            If MsgBox.Ask("Are you sure you want to delete " & CatRow("title").ToString() & "?" & vbCrLf & _
              "All parts corresponding to this category will be deleted!", Nothing) Then
                 ' The id is read before Delete, because a deleted DataRow's current values can
                 ' no longer be read.
-                Dim CatId As String = Ratrow("id").ToString()
-                Ratrow.Delete()
+                Dim CatId As String = CatRow("id").ToString()
+                CatRow.Delete()
                 ' Writes the row's deletion through CatTable and broadcasts.
                 ' DeletePartCategory is then called with the saved id.
                 Save()
