@@ -76,6 +76,8 @@ Public Class ReportsTests
         intro.Items(1).Selected = True
         Click(page, "bnMoveUp")
         Assert.Equal("Scope 1,New Heading 2", Scalar("SELECT group_concat(title || ' ' || rank) FROM (SELECT title, rank FROM intro_boilerplate_headings ORDER BY rank)"))
+        Click(page, "bnMoveDown")
+        Assert.Equal("New Heading 1,Scope 2", Scalar("SELECT group_concat(title || ' ' || rank) FROM (SELECT title, rank FROM intro_boilerplate_headings ORDER BY rank)"))
 
         Control(Of RadioButton)(page, "rbOutro").Checked = True
         Dim outro As CheckedListView = Control(Of CheckedListView)(page, "lvOutroHeadings")

@@ -1048,11 +1048,11 @@ NextItem:
         Dim litem1, litem2 As UniqueListViewItem
         litem1 = CType(llist.SelectedItems(0), UniqueListViewItem)
         litem2 = CType(llist.Items(litem1.Index + 1), UniqueListViewItem)
-        ' After removing litem1, litem2's index drops by one, so inserting at litem2.Index + 1
-        ' places litem1 just after it. For example, with A at 0 and B at 1 and A selected,
-        ' removing A puts B at 0, and inserting at 1 gives B, A.
-        llist.Items.RemoveAt(litem1.Index)
-        llist.Items.Insert(litem2.Index + 1, litem1)
+        ' Removing the item below does not change litem1's index, so inserting at litem1.Index
+        ' puts litem2 directly above it. For example, with A at 0 and B at 1 and A selected,
+        ' removing B and inserting it at 0 gives B, A.
+        llist.Items.RemoveAt(litem2.Index)
+        llist.Items.Insert(litem1.Index, litem2)
         litem1.EnsureVisible()
 
         'Swap items
