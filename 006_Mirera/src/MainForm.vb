@@ -90,8 +90,7 @@ Partial Public Class MainForm
         ' ProgramStarted copies on every start, without looking at the last date.
         If Config("DBBackupOption") = ConfigForm.DBBackupOptions.ProgramStarted.ToString Then
 
-            CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb")
-            If Not CopyFailed Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
+            If CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb") Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
 
         ElseIf Config("DBBackupOption") = ConfigForm.DBBackupOptions.OncePerWeek.ToString Then
 
@@ -99,26 +98,21 @@ Partial Public Class MainForm
             ' before the 9th, so a new copy is made.
             If strLastBackupDate = "" Or Convert.ToDateTime(strLastBackupDate).AddDays(7) < Date.Now Then
 
-                CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb")
-                If Not CopyFailed Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
+                If CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb") Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
             End If
         ElseIf Config("DBBackupOption") = ConfigForm.DBBackupOptions.OncePerMonth.ToString Then
 
             If strLastBackupDate = "" Or Convert.ToDateTime(strLastBackupDate).AddMonths(1) < Date.Now Then
 
-                CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb")
-                If Not CopyFailed Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
+                If CopyDatabase(CStr(Config("DBBackupFolder")), "ClearEst_AutoBackup.mdb") Then key.SetValue("LastBackupDate", DateTime.Now.ToShortDateString)
             End If
         End If
         key.Close()
 
     End Sub
 
-    Private Shared CopyFailed As Boolean
-
-    Public Shared Sub CopyDatabase(ByVal dir As String, ByVal file As String)
-        CopyFailed = False
-        If Not System.IO.Directory.Exists(dir) Then Exit Sub
+    Public Shared Function CopyDatabase(ByVal dir As String, ByVal file As String) As Boolean
+        If Not System.IO.Directory.Exists(dir) Then Return True
         ' A folder ending in neither slash gets a backslash, so "C:\Backups" becomes
         ' "C:\Backups\".
         If dir.LastIndexOf("/") < dir.Length - 1 And dir.LastIndexOf("\") < dir.Length - 1 Then
@@ -129,15 +123,15 @@ Partial Public Class MainForm
         If Config("MainDatabaseFile").Replace("/", "\") <> (dir + file).Replace("/", "\") Then
             Try
                 ' The copy overwrites an older backup of the same name; any error is caught,
-                ' reported to the user, and the method returns normally.
+                ' reported to the user and returned as False.
                 System.IO.File.Copy(CStr(Config("MainDatabaseFile")), dir + file, True)
             Catch ex As Exception
-                CopyFailed = True
                 MsgBox.Alert(ex.Message, Nothing)
-
+                Return False
             End Try
         End If
-    End Sub
+        Return True
+    End Function
 
     Private Sub InitInterface()
         AppContext.MainForm = Me

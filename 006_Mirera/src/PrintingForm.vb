@@ -90,9 +90,9 @@ Public Class PrintingForm
         End If
 
         ' Boilerplate is read again so that grouping can happen for any caller whose data set has a
-        ' Projects table whenever the boilerplate page exists. Grouping runs after the data set is built because it rewrites
-        ' the Projects, Categories, Parts, Payment, Payments and Alternates tables that were
-        ' already filled.
+        ' Projects table whenever the boilerplate page exists. Grouping runs after the data set is
+        ' built because it rewrites the Projects, Categories, Parts, Payment, Payments and
+        ' Alternates tables that were already filled.
         Boilerplate = Navigator.GetPage(GetType(BoilerplateForm))
         If Not Boilerplate Is Nothing Then
             If Boilerplate.ProjectsGrouped AndAlso ReportDataSet.Tables.Contains("Projects") Then GroupProjects()
