@@ -258,6 +258,7 @@ Public Class Navigator
       toshow.Id = pageForm
 
       toshow.Dock = DockStyle.Fill
+      MainForm.ContentArea.Controls.Add(toshow)
     End If
 
     ' The page is brought to the front and shown before OnShow, so it is visible when its OnShow
@@ -301,8 +302,15 @@ Public Class Navigator
 #Region "   GetSdiPage"
   Private Shared Function GetSdiPage(ByVal pageForm As Type) As PageControl
     Dim page As PageControl
-
-    Return page
+    For Each ctrl As Control In MainForm.ContentArea.Controls
+      page = ctrl
+      If pageForm Is Nothing Then
+        If page.Visible Then Return page
+      ElseIf page.Id Is pageForm Then
+        Return page
+      End If
+    Next
+    Return Nothing
 
   End Function
 #End Region
