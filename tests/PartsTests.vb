@@ -210,6 +210,7 @@ Public Class PartsTests
 
         Control(Of RadioButton)(editor, "rbInsertBottom").Checked = True
         Control(Of TextBox)(editor, "tbName").Text = "Roof"
+        grid.CurrentCell = New DataGridCell(0, 1)
         Click(editor, "bnAdd")
         Assert.Equal("Framing,Roof", Scalar("SELECT group_concat(title) FROM (SELECT title FROM part_categories ORDER BY rank)"))
 

@@ -72,13 +72,13 @@ namespace VelvaRex
 				// Pushes any pending cell edit into the old source before the source is switched.
 				if(this.ListManager != null)
 					this.ListManager.EndCurrentEdit();
-				// Any exception in this block, including the cast to GridViewColumn, is swallowed,
-				// and AdjustView still runs afterwards.
+				// Any exception in this block is swallowed, and AdjustView still runs afterwards. A
+				// plain column style (not a GridViewColumn) has no LooseFocus and is passed over.
 				try{
 					DataGridTableStyle keptTableStyle = null;
 					if (this.TableStyles.Count > 0)
 						if(this.TableStyles[0].GridColumnStyles.Count > 0){
-							((GridViewColumn)this.TableStyles[0].GridColumnStyles[this.CurrentCell.ColumnNumber]).LooseFocus();
+							(this.TableStyles[0].GridColumnStyles[this.CurrentCell.ColumnNumber] as GridViewColumn)?.LooseFocus();
 							// The first table style loses focus, is removed and is then re-added,
 							// so the same style object stays in place for the new source.
 							keptTableStyle = this.TableStyles[0];
