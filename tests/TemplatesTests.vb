@@ -93,8 +93,10 @@ Public Class TemplatesTests
         page.Qty_Changing(New EditableListView.ColumnChangeEventArgs("2", "5", 1))
         Assert.Equal("$1,230.00", Control(Of TextBox)(page, "tbTotal").Text)
 
+        parts.Items(1).Checked = False
         Click(page, "bnClearQty")
         Assert.Equal("", parts.Items(0).SubItems(1).Text)
+        Assert.False(parts.Items(1).Checked)
     End Sub
 
     <Fact>

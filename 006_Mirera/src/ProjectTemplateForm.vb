@@ -103,7 +103,7 @@ Public Class ProjectTemplateForm
         ' Build checkstate table first
         Dim lvi As Mirera.GuiComponents.UniqueListViewItem
         For Each lvi In lvParts.Items
-            PartsCheckState(lvi.Id) = lvi.Checked
+            PartsCheckState(CLng(lvi.Id)) = lvi.Checked
         Next
 
         ' BeginUpdate/EndUpdate stop the list redrawing once per added item.
