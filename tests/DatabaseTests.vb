@@ -61,6 +61,13 @@ Public Class DatabaseTests
         table.SaveToDatabase()
         Assert.Equal("Dallas", Scalar("SELECT city FROM customers WHERE last_name='Smith'"))
         Assert.Equal("1", Scalar("SELECT COUNT(*) FROM customers"))
+
+        ' Saving the added rows alone leaves the other edits to be saved later.
+        table.Select("last_name='Smith'")(0)("city") = "Houston"
+        table.Rows.Add(Nothing, "Brown", "Tyler")
+        table.SaveToDatabase(DataRowState.Added)
+        table.SaveToDatabase()
+        Assert.Equal("Houston", Scalar("SELECT city FROM customers WHERE last_name='Smith'"))
     End Sub
 
     <Fact>

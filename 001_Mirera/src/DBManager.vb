@@ -178,10 +178,11 @@ Public Class DBManager
 			
 			'update db
 			oAdapter.Update(IIf(rowstate = 0, GetChanges, GetChanges(rowstate)))
-			' Update works on the copy returned by GetChanges, so this table's own rows are marked
-			' unchanged here. AcceptChanges marks every row, including rows outside the saved
-			' rowstate.
-			AcceptChanges()
+			' Update works on the copy returned by GetChanges, so this table's own saved rows are
+			' marked unchanged here. Rows outside the saved rowstate stay pending.
+			For Each oRow As DataRow In Me.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted)
+				If rowstate = 0 Or oRow.RowState = rowstate Then oRow.AcceptChanges()
+			Next
 			SaveToDatabase = True
 			
 		End Function
@@ -425,7 +426,7 @@ Public Class DBManager
 	''' null.
 	''' </summary>
 	Public Sub ToDBNullStr(ByRef str As Object)
-		If TypeOf str Is String And str.ToString() = "" Then
+		If TypeOf str Is String AndAlso str.ToString() = "" Then
 			str = DBNull.Value
 		End If
 	End Sub
